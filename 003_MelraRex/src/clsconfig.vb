@@ -1,0 +1,4 @@
+Public Class clsConfig
+    Public DecimalChar As String = ","
+
+End Class
