@@ -1,7 +1,6 @@
 using System;
 using System.Data;
 using System.Drawing;
-using MelraRex.Properties;
 using System.Windows.Forms;
 using MelraRex;
 

@@ -118,7 +118,7 @@ Class PdfPageEvents
             For Each xxx As clsField In mReportItem.ReportFields
                 cell = New PdfPCell(New Phrase(xxx.FieldHeader, FontFactory.GetFont("Arial", 8, Font.BOLD)))
                 cell.Border = 242
-                cell.BackgroundColor = New iTextSharp.text.Color(192, 192, 192)
+                cell.BackgroundColor = New iTextSharp.text.BaseColor(192, 192, 192)
                 cell.HorizontalAlignment = 0 'left
                 cell.FixedHeight = 15
                 .AddCell(cell)

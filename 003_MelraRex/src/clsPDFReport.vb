@@ -387,10 +387,10 @@ Public Class clsPDFReport
 
         ' COLZ_RIGHT (21) is used as the red component of the border colour, so renumbering that
         ' style also recolours the table border.
-        tbl.BorderColor = New iTextSharp.text.Color(COLZ_RIGHT, 89, 142)
+        tbl.BorderColor = New iTextSharp.text.BaseColor(COLZ_RIGHT, 89, 142)
         tbl.BorderWidth = 2
 
-        tbl.WidthPercentage = 100
+        tbl.Width = 100
 
         Dim fld As clsField
 
@@ -566,7 +566,7 @@ Public Class clsPDFReport
                     tbl.AddCell(cell)
                 Next
         End Select
-        tbl.DefaultCellBackgroundColor = New iTextSharp.text.Color(255, 255, 255)
+        tbl.DefaultCellBackgroundColor = New iTextSharp.text.BaseColor(255, 255, 255)
         Return tbl
     End Function
 
@@ -1499,7 +1499,9 @@ Public Class clsPDFReport
     Private Sub InsertWaterMark(ByRef Document As iTextSharp.text.Document)
         If ReportBaseClass._parent.olicense.LicenseIsTrial Then
 
-            Dim img As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(My.Resources.wm, System.Drawing.Imaging.ImageFormat.Bmp)
+            Dim wmStream As New IO.MemoryStream
+            My.Resources.wm.Save(wmStream, System.Drawing.Imaging.ImageFormat.Bmp)
+            Dim img As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(wmStream.ToArray())
             img.SetAbsolutePosition(40, Document.PageSize.Height - 105)
 
             Document.Add(img)

@@ -89,6 +89,7 @@ Public Class clsProject
 
     Public Sub New()
         SetCommonProject(Me)
+        olicense = New LicenseManager
     End Sub
 
     Public Property ProjectName() As String

@@ -34,15 +34,15 @@ Public Class clsReportItem
 	''' </summary>
 	Structure CellProp
 		Dim font As iTextSharp.text.Font
-		Dim fontColor As iTextSharp.text.Color
+		Dim fontColor As iTextSharp.text.BaseColor
 		Dim border As Boolean
-		Dim borderColor As iTextSharp.text.Color
+		Dim borderColor As iTextSharp.text.BaseColor
 		Dim borderWidth As Integer
 		Dim borderLeft As Boolean
 		Dim borderRight As Boolean
 		Dim borderTop As Boolean
 		Dim borderBottom As Boolean
-		Dim backcolor As iTextSharp.text.Color
+		Dim backcolor As iTextSharp.text.BaseColor
 	End Structure
 
 	Public _parent As clsProject
@@ -1100,14 +1100,14 @@ Public Class clsReportItem
 		' switched off and a white background. Nothing then carries over from a previous skin when
 		' this skin omits a setting.
 		For f As Integer = 0 To 32
-			_cellprop(f).borderColor = New iTextSharp.text.Color(0, 0, 0)
+			_cellprop(f).borderColor = New iTextSharp.text.BaseColor(0, 0, 0)
 			_cellprop(f).borderWidth = 1
 			_cellprop(f).border = False
 			_cellprop(f).borderLeft = False
 			_cellprop(f).borderRight = False
 			_cellprop(f).borderBottom = False
 			_cellprop(f).borderTop = False
-			_cellprop(f).backcolor = New iTextSharp.text.Color(255, 255, 255)
+			_cellprop(f).backcolor = New iTextSharp.text.BaseColor(255, 255, 255)
 		Next
 		Dim col(2) As Integer
 
@@ -1154,17 +1154,17 @@ Public Class clsReportItem
 	Public Sub BindSkinItem(ByVal sknname As String, ByVal sknindex As Integer)
 		Dim col(2) As Integer
 		If _Skin.GetColorElement(sknname & ".Backcolor", col) Then
-			_cellprop(sknindex).backcolor = New iTextSharp.text.Color(col(0), col(1), col(2))
+			_cellprop(sknindex).backcolor = New iTextSharp.text.BaseColor(col(0), col(1), col(2))
 		End If
 	 
 		' The font object is always replaced here, so the font colour can only be applied after
 		' this line.
 		_cellprop(sknindex).font = common.GetPDFFont(_Skin, sknname & ".Font.Face", sknname & ".Font.size", sknname & ".Font.Style")
 		If _Skin.GetColorElement(sknname & ".Border.color", col) Then
-			_cellprop(sknindex).borderColor = New iTextSharp.text.Color(col(0), col(1), col(2))
+			_cellprop(sknindex).borderColor = New iTextSharp.text.BaseColor(col(0), col(1), col(2))
 		End If
 		If _Skin.GetColorElement(sknname & ".Fontcolor", col) Then
-			_cellprop(sknindex).font.Color = New iTextSharp.text.Color(col(0), col(1), col(2))
+			_cellprop(sknindex).font.Color = New iTextSharp.text.BaseColor(col(0), col(1), col(2))
 		End If
 		Dim wid As Integer
 		' A positive overall width switches on all four sides. The per-side settings below can
@@ -1198,73 +1198,73 @@ Public Class clsReportItem
 
 
 	''' <summary>
-	''' A hard-coded style using ARIAL.TTF from the fixed Windows fonts folder; in iTextSharp, style
+	''' A hard-coded style using arial.TTF from the fonts folder (GetFontPath); in iTextSharp, style
 	''' 1 is bold. Only some entries are touched, and the rest keep what they held.
 	''' </summary>
 	Private Sub formulaire()
-		Dim helveticaItalic As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont("C:\\WINDOWS\\FONTS\\ARIAL.TTF", "Cp1252", False)
+		Dim helveticaItalic As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(common.GetFontPath() & "arial.TTF", "Cp1252", False)
 		_cellprop(0).font = New iTextSharp.text.Font(helveticaItalic, 9, 1)
 		 
 		_cellprop(0).borderTop = True
-		_cellprop(0).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(0).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(2).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
 		_cellprop(2).borderRight = True
 		_cellprop(2).borderTop = True
 		_cellprop(2).borderBottom = True
-		_cellprop(2).backcolor = New iTextSharp.text.Color(221, 221, 221)
-		_cellprop(2).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(2).backcolor = New iTextSharp.text.BaseColor(221, 221, 221)
+		_cellprop(2).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(3).borderLeft = True
 		_cellprop(3).borderTop = True
 		_cellprop(3).borderBottom = True
-		_cellprop(3).backcolor = New iTextSharp.text.Color(221, 221, 221)
-		_cellprop(3).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(3).backcolor = New iTextSharp.text.BaseColor(221, 221, 221)
+		_cellprop(3).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		'underline
 		_cellprop(11).borderLeft = True
-		_cellprop(11).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(11).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(12).borderRight = True
-		_cellprop(12).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(12).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 
 		'End of page Total
 		_cellprop(5).borderLeft = True
-		_cellprop(5).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(5).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(6).borderRight = True
-		_cellprop(6).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(6).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(4).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
 		_cellprop(6).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
 		_cellprop(8).borderLeft = True
-		_cellprop(8).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(8).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(9).borderRight = True
-		_cellprop(9).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(9).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(7).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
 		_cellprop(9).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
 		_cellprop(13).borderTop = True
 		_cellprop(13).borderBottom = True
-		_cellprop(13).backcolor = New iTextSharp.text.Color(192, 192, 192)
-		_cellprop(13).borderColor = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(13).backcolor = New iTextSharp.text.BaseColor(192, 192, 192)
+		_cellprop(13).borderColor = New iTextSharp.text.BaseColor(129, 129, 129)
 		_cellprop(13).font = New iTextSharp.text.Font(helveticaItalic, 9, 1)
 
 		_cellprop(14).font = New iTextSharp.text.Font(helveticaItalic, 14, 1)
-		_cellprop(14).font.Color = New iTextSharp.text.Color(129, 129, 129)
+		_cellprop(14).font.Color = New iTextSharp.text.BaseColor(129, 129, 129)
 	End Sub
 	''' <summary>
-	''' The same pattern with VERDANA.TTF; style 0 is normal and 1 is bold.
+	''' The same pattern with verdana.TTF; style 0 is normal and 1 is bold.
 	''' </summary>
 	Private Sub Bleu()
-		Dim helveticaItalic As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont("C:\\WINDOWS\\FONTS\\VERDANA.TTF", "Cp1252", False)
+		Dim helveticaItalic As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(common.GetFontPath() & "verdana.TTF", "Cp1252", False)
 
 
 		_cellprop(0).font = New iTextSharp.text.Font(helveticaItalic, 9, 1)
-		_cellprop(0).font.Color = New iTextSharp.text.Color(35, 51, 153)
-		_cellprop(0).borderColor = New iTextSharp.text.Color(35, 51, 153)
+		_cellprop(0).font.Color = New iTextSharp.text.BaseColor(35, 51, 153)
+		_cellprop(0).borderColor = New iTextSharp.text.BaseColor(35, 51, 153)
 		 
 		_cellprop(2).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
-		_cellprop(2).font.Color = New iTextSharp.text.Color(35, 51, 153)
+		_cellprop(2).font.Color = New iTextSharp.text.BaseColor(35, 51, 153)
 		_cellprop(4).borderTop = True
 		_cellprop(6).borderTop = True
 		_cellprop(7).borderTop = True
 		_cellprop(9).borderTop = True
 		
-		_cellprop(2).borderColor = New iTextSharp.text.Color(35, 51, 153)
+		_cellprop(2).borderColor = New iTextSharp.text.BaseColor(35, 51, 153)
 
 		_cellprop(4).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)
 		_cellprop(6).font = New iTextSharp.text.Font(helveticaItalic, 8, 1)

@@ -21,22 +21,10 @@ Module common
     Private Const MAX_PATH As Long = 260
     Private Const FILE_ATTRIBUTE_DIRECTORY As Long = &H10
     Private Const FILE_ATTRIBUTE_NORMAL As Long = &H80
-    Public iTextfonts As New Collection
-    Public iTextfontNames As New Collection
     ''' <summary>
     ''' Appended to resource keys by DW_GetText.
     ''' </summary>
     Public ApplicationLanguage As String = "en"
-    Public Function CCreateField(ByRef ds As clsDataset, ByVal tbl As String, ByVal fld As String, ByVal asname As String, _
-ByVal typ As String) As clsField
-        Dim tmp As New clsField
-        tmp.FieldName = fld
-        tmp.TableName = tbl
-        tmp.AsName = asname
-        tmp.Type = typ
-        ds.GetFieldType(tmp)
-        CCreateField = tmp
-    End Function
     Public Function RepeatChar(ByVal chr As String, ByVal count As Integer) As String
         RepeatChar = ""
         ' A count of zero or less returns an empty string.
@@ -158,26 +146,6 @@ ByVal typ As String) As clsField
                 If schr = "'" And stext.Substring(i - 2, 1) = " " Then RemoveSpecialChar = RemoveSpecialChar + schr
             End If
         Next
-    End Function
-    Public Function ItemExistInCollection(ByRef cl As Collection, ByVal fldTableName As String, fldFieldName As String) As Boolean
-        ItemExistInCollection = False
-        For Each ifld As clsField In cl
-            ' A field matches only when both its name and its table match.
-            If ifld.FieldName = fldFieldName And ifld.TableName = fldTableName Then Return True
-        Next
-    End Function
-    Public Sub ClearCollection(ByRef cl As Collection)
-        For Each ifld As clsField In cl
-            ifld = Nothing
-        Next
-        cl.Clear()
-    End Sub
-
-    Public Function GetFontPath() As String
-        Dim system_folder As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
-        ' The fonts folder sits beside the system folder. For example, C:\Windows\System32 gives
-        ' C:\Windows\FONTS\.
-        GetFontPath = Path.GetDirectoryName(system_folder) & Path.DirectorySeparatorChar & "FONTS" & Path.DirectorySeparatorChar
     End Function
 
     Public Sub CreateShortCut(ByVal sAppNameInStartPrograms As String, ByVal sfolder As String, ByVal _

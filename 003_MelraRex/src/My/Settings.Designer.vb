@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Fonts")>  _
+        Public ReadOnly Property FontsFolder() As String
+            Get
+                Return CType(Me("FontsFolder"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

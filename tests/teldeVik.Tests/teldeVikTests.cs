@@ -1,0 +1,119 @@
+using System;
+using System.Data;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using TeldeVik;
+using Xunit;
+
+namespace teldeVik.Tests
+{
+	public class ModelsRepositoryTests
+	{
+		// Presses Select in the models dialog once it is shown.
+		static void SelectFirstModelWhenShown()
+		{
+			Timer t = new Timer();
+			t.Interval = 500;
+			t.Tick += delegate
+			{
+				frmViewModels f = Application.OpenForms.OfType<frmViewModels>().FirstOrDefault();
+				if (f == null)
+					return;
+				t.Stop();
+				((Button)f.Controls.Find("btnSelect", true)[0]).PerformClick();
+			};
+			t.Start();
+		}
+
+		[Fact]
+		public void View_ListsTheLibraryModels_AndReturnsTheChosenOne()
+		{
+			// The library is read under the application's folder: point it at the copy beside the tests.
+			string models = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models");
+			Assert.True(File.Exists(Path.Combine(models, "modelsLibray.xml")));
+			ModelsRepository repository = new ModelsRepository();
+			repository.ModelsRelPath = "/" + new Uri(Application.StartupPath + "/").MakeRelativeUri(new Uri(models + "/")).ToString();
+
+			// Twice: the second View clears the models the first one loaded.
+			for (int i = 0; i < 2; i++)
+			{
+				SelectFirstModelWhenShown();
+				repository.View();
+				Assert.EndsWith("Contacts.qap", repository.modelFullName.Replace('\\', '/'));
+			}
+
+			DataTable dt = repository.CreateDataTable(repository.DW_GetText("All"));
+			Assert.Equal(1, dt.Rows.Count);
+			Assert.Equal("Contacts.qap", dt.Rows[0]["Name"]);
+			Assert.Equal("Contacts and companies", dt.Rows[0]["Title"]);
+			Assert.NotNull(dt.Rows[0]["Image"] as byte[]);
+			Assert.Equal(1, repository.CreateDataTable(repository.DW_GetText("HomeAndPersonal")).Rows.Count);
+			Assert.Equal(0, repository.CreateDataTable(repository.DW_GetText("Professional")).Rows.Count);
+		}
+	}
+
+	public class CardsViewTests
+	{
+		[Fact]
+		public void BindData_MakesOneCardPerRow_InRowOrder()
+		{
+			DataTable dt = new DataTable();
+			dt.Columns.Add("Image", typeof(byte[]));
+			dt.Columns.Add("Title");
+			dt.Rows.Add(null, "Black");
+			dt.Rows.Add(null, "Blue1");
+			dt.Rows.Add(null, "Caramel");
+
+			using (ucCardsViewBase view = new ucCardsViewBase())
+			{
+				view.ImageFieldName = "Image";
+				view.TitleFieldName = "Title";
+				view.DescriptionFieldName = "NoSuchColumn";
+				view.BindData(dt);
+
+				ucCard[] cards = view.Controls.OfType<ucCard>().OrderBy(c => c.Index).ToArray();
+				Assert.Equal(new[] { "Black", "Blue1", "Caramel" }, cards.Select(c => c.Title));
+				Assert.Equal(new[] { 0, 1, 2 }, cards.Select(c => c.Index));
+				Assert.Equal("", cards[0].Description);
+
+				view.SetSelectedCard(2);
+				Assert.Equal(2, view._lastSelectedCard.Index);
+				view.SetSelectedCard(0);
+				Assert.False(cards[2].Selected);
+				Assert.True(cards[0].Selected);
+
+				// Binding again replaces the cards and the selection.
+				dt.Rows.RemoveAt(0);
+				view.BindData(dt);
+				Assert.Equal(2, view.Controls.OfType<ucCard>().Count());
+				Assert.Null(view._lastSelectedCard);
+			}
+		}
+	}
+
+	public class RulerColumnCollectionTests
+	{
+		[Fact]
+		public void AddInsertRemove_KeepTheColumnsOrder()
+		{
+			ucPositionRuler ruler = new ucPositionRuler();
+			RulerColumnCollection cols = (RulerColumnCollection)Activator.CreateInstance(typeof(RulerColumnCollection),
+				BindingFlags.Instance | BindingFlags.NonPublic, null, new object[] { ruler }, null);
+			RulerColumn a = new RulerColumn(), b = new RulerColumn(), c = new RulerColumn(), d = new RulerColumn();
+
+			cols.Add(a);
+			cols.Add(b);
+			cols.Add(c);
+			cols.Remove(b);
+			cols.Insert(1, d);
+			cols.Add(b);
+			cols.RemoveAt(0);
+
+			Assert.Equal(new[] { d, c, b }, cols.ToArray());
+			Assert.Same(ruler, cols.Owner);
+			Assert.Throws<ApplicationException>(() => cols.RemoveAll(x => true));
+		}
+	}
+}
