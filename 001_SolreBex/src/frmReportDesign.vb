@@ -159,4 +159,53 @@ Public Class frmReportDesign
         pnlParam.Location = New Point(5, 5)
     End Sub
 
+    ''' <summary>
+    ''' Fills the pages that follow the general page, one clsucSelectionParams per page, for each
+    ''' report type. The pages edit the report's own collections.
+    ''' </summary>
+    Private Sub LoadParams()
+        Dim p As clsucSelectionParams
+        paramListReport.Add(NewParam("ListColumns", rptitem.ListFields, False, False, True, True))
+        paramListReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
+
+        paramDetReport.Add(NewParam("ReportColumns", rptitem.ReportFields, False, False, False, False))
+        paramDetReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
+
+        paramMDReport.Add(NewParam("RegrCol", rptitem.GroupByItems, False, False, False, False))
+        paramMDReport.Add(NewParam("ReportColumns", rptitem.ReportFields, False, False, False, False))
+        paramMDReport.Add(NewParam("ListColumns", rptitem.ListFields, False, False, True, True))
+        paramMDReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
+
+        ' A crosstab groups by exactly two fields: the first gives the rows, the second the columns.
+        p = NewParam("RowGroup", rptitem.GroupByItems, False, False, False, False)
+        p.OneElementInFieldsLB = True
+        p.OneElementIndex = 0
+        paramCTReport.Add(p)
+        p = NewParam("ColGroup", rptitem.GroupByItems, False, False, False, False)
+        p.OneElementInFieldsLB = True
+        p.OneElementIndex = 1
+        paramCTReport.Add(p)
+        paramCTReport.Add(NewParam("ReportColumns", rptitem.ReportFields, True, True, False, False))
+        paramCTReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
+
+        paramCumReport.Add(NewParam("RegrCol", rptitem.GroupByItems, False, False, False, False))
+        paramCumReport.Add(NewParam("ReportColumns", rptitem.ReportFields, True, True, False, False))
+        paramCumReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
+    End Sub
+
+    ''' <summary>
+    ''' combo shows the combo box: the aggregate functions when agregat is True, else the filter
+    ''' types. total shows the column total check box, counter the row counter link.
+    ''' </summary>
+    Private Function NewParam(ByVal titlekey As String, ByVal flds As Collection, ByVal combo As Boolean, ByVal agregat As Boolean, ByVal total As Boolean, ByVal counter As Boolean) As clsucSelectionParams
+        Dim p As New clsucSelectionParams
+        p.SubTitle = common.DW_GetText(titlekey)
+        p.FldCollection = flds
+        p.ViewAgregatListBox = combo
+        p.AgregatListBoxType = agregat
+        p.ViewCheckBox = total
+        p.Agregat = counter
+        Return p
+    End Function
+
 End Class

@@ -29,7 +29,7 @@ Public Class frmReportMessag
 #End Region
 
     Private Sub FrmMessag_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Button2.Text = MelraRex.common.DW_GetText("Close")
+        Me.Button2.Text = common.DW_GetText("Close")
         Me.PictureBox1.Image = ImageList1.Images.Item(0)
         If _IsReportErrors Then
             DataGridView1.AutoGenerateColumns = True

@@ -376,7 +376,6 @@ Public Class ucDetailView
     ''' </summary>
     Public Function CreateChildsControls() As Boolean
         Dim bf As BoundField
-        Dim lc As clsLayoutColumn
         Dim c As Color
         For Each bf In _Fields
             If Not bf.Control Is Nothing Then
@@ -1489,7 +1488,7 @@ Public Class ucDetailView
             For Each thisfld In _ParentCurReltbl._LinkFields
 
 
-                fld = common.CCreateField(Me._parentProject.ds, _ParentCurReltbl._TableName, thisfld.FieldHeader, thisfld.FirstOperValue, "=")
+                fld = MelraRex.common.CCreateField(Me._parentProject.ds, _ParentCurReltbl._TableName, thisfld.FieldHeader, thisfld.FirstOperValue, "=")
                 fld.FieldHeader = thisfld.FieldName
                 fld.Selected = True
 
@@ -1686,13 +1685,13 @@ Public Class ucDetailView
             If Not .HaveComputedColumn Then Exit Sub
 
             dr = Me._dt.Rows(Me.DataSource.Position)
-            fd = common.CCreateField(Me._parentProject.ds, "[_vw__" & .TableName & "]", "[_vw__" & .TableName & "].*", "", "CONSTANT")
+            fd = MelraRex.common.CCreateField(Me._parentProject.ds, "[_vw__" & .TableName & "]", "[_vw__" & .TableName & "].*", "", "CONSTANT")
             Me._parentProject.ds.AddQueryElement("selectfield", fd)
 
 
             For Each bf In .Fields
                 If bf.IsPrimaryKey Then
-                    fd = common.CCreateField(Me._parentProject.ds, .TableName, bf.DataField, "", "=")
+                    fd = MelraRex.common.CCreateField(Me._parentProject.ds, .TableName, bf.DataField, "", "=")
                     fd.Agregat = dr.Item(bf.DataField).ToString()
                     ' Key values are passed as numbers in the filter.
                     fd.FieldFamilyType = "Number"

@@ -630,6 +630,9 @@ Public Class ucxContainer
             End If
             qadl.DataTableFill(_dt, _SQLText)
         End If
+        ' Mono's grid ignores columns that a fill adds to the table it is bound to, so it is bound
+        ' again once the columns exist.
+        If Not _uuclist.ucList1 Is Nothing Then _uuclist.ucList1.DataGridView1.DataSource = Nothing : _uuclist.ucList1.DataGridView1.DataSource = _dt
         If Not _uuclist.ucGallery1 Is Nothing Then
             _uuclist.ucGallery1.Dt = _dt
         End If

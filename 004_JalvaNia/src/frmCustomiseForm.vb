@@ -13,7 +13,7 @@ Public Class frmCustomiseForm
     ''' </summary>
     Private InProcess As Boolean = False
     Public dt As New DataTable
-    Public WithEvents __ucFormView As MelraRex.ucDetailView
+    Public WithEvents __ucFormView As ucDetailView
 
     Private Sub Leftbtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Leftbtn.Click
         ' StartCol is 1-based, so a field already in column 1 stays put.

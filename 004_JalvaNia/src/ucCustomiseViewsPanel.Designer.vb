@@ -64,6 +64,7 @@ Partial Class ucCustomiseViewsPanel
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        FillBlankImages(Me.ImageList1, 3)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "Form_16x16.png")
         Me.ImageList1.Images.SetKeyName(1, "List_16x16.png")

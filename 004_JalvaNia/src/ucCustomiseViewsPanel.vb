@@ -19,6 +19,18 @@ Partial Public Class ucCustomiseViewsPanel
     ''' _project, FormPanel and ListPanel must be set before this is called, since all three are
     ''' used without a check.
     ''' </summary>
+    ''' <summary>
+    ''' Search mode of the field selection: each field gets a filter type ("Champ" or "Liste");
+    ''' image and hyperlink fields cannot be searched.
+    ''' </summary>
+    Private Sub ucCustomiseViewsPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        prm2.SubTitle = DW_GetText("SearchView")
+        prm2.TextBoxLabel = DW_GetText("lblLabel")
+        prm2.ViewAgregatListBox = True
+        prm2.AgregatListBoxType = False
+        prm2.NotAutFlags = "BILI"
+    End Sub
+
     Public Sub RefreshPanel(Optional ByVal force As Boolean = False)
 
         Dim tbl As clsTable

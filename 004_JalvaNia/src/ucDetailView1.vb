@@ -731,12 +731,12 @@ Public Class ucDetailView1
 
             ' The refresh reads from the view named "_vw__" plus the table name, filtered on the
             ' primary key values of the current row.
-            colct = common.CCreateField(_parentProject.ds, "[_vw__" & tbl.TableName & "]", "[_vw__" & tbl.TableName & "].*", "", "CONSTANT")
+            colct = MelraRex.common.CCreateField(_parentProject.ds, "[_vw__" & tbl.TableName & "]", "[_vw__" & tbl.TableName & "].*", "", "CONSTANT")
             _parentProject.ds.AddQueryElement("selectfield", colct)
 
             For Each fld In tbl.Fields
                 If fld.IsPrimaryKey Then
-                    colct = common.CCreateField(_parentProject.ds, tbl.TableName, fld.DataField, "", "=")
+                    colct = MelraRex.common.CCreateField(_parentProject.ds, tbl.TableName, fld.DataField, "", "=")
                     colct.agregat = navRow(fld.DataField).ToString
 
                     colct.FieldFamilyType = "Number"

@@ -45,6 +45,7 @@ Partial Class ucDropDownImage
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        FillBlankImages(Me.ImageList1, 18)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Magenta
         Me.ImageList1.Images.SetKeyName(0, "yes_no_16x16.bmp")
         Me.ImageList1.Images.SetKeyName(1, "calendar_16x16.bmp")

@@ -7,6 +7,18 @@ Partial Public Class ucListDesignPanel
         AddHandler Me.Load, AddressOf ucListDesignPanel_Load
     End Sub
 
+    ''' <summary>
+    ''' List mode of the field selection ("List.JPG"): image fields cannot be list columns.
+    ''' The panel can be filled before it is first shown, so it is filled again here.
+    ''' </summary>
+    Private Sub ucListDesignPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        prm1.ImageTitle = "List.JPG"
+        prm1.SubTitle = DW_GetText("ListView")
+        prm1.TextBoxLabel = DW_GetText("lblLabel")
+        prm1.NotAutFlags = "BI"
+        RefreshData()
+    End Sub
+
     Public Sub RefreshData()
         Me.UcSelectFieldsPanel1.Init2(prm1, _project)
         UcSelectFieldsPanel1.RefreshData()

@@ -58,6 +58,7 @@ Partial Class ucTableFieldsSelection
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        FillBlankImages(Me.ImageList1, 2)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Magenta
         Me.ImageList1.Images.SetKeyName(0, "table_16x16.png")
         Me.ImageList1.Images.SetKeyName(1, "column_16x16.png")
