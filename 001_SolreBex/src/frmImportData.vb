@@ -25,6 +25,7 @@ Public Class frmImportData
 
         'Charger le listbox avec les table de la cible et creer si besoin des traitements 
         LoadTargetTablesListBox()
+        lbTables.SelectedIndex = 0
         InProcess = False
 
         idi = _prj.ImportData.GetImportDataItem(lbTables.Text)
@@ -33,8 +34,8 @@ Public Class frmImportData
         LoadMasterDataSourceParameters()
 
         InProcess = True
-        ' This selection change is suppressed by InProcess, so the source parameters for the first
-        ' table are loaded explicitly on the next line.
+        ' The first table is already selected, so this raises no selection change; the source
+        ' parameters for the first table are loaded explicitly on the next line.
         lbTables.SelectedIndex = 0
         LoadSourceDataParameters(0)
         InProcess = False

@@ -58,6 +58,8 @@ Public Class frmReportDesign
 
         _pnlindex = 0
         Call ActivatePanel()
+        ' The font scaling of the form moves the buttons after the last Resize.
+        Call ResizeMe()
     End Sub
 
 
@@ -165,7 +167,7 @@ Public Class frmReportDesign
     ''' </summary>
     Private Sub LoadParams()
         Dim p As clsucSelectionParams
-        paramListReport.Add(NewParam("ListColumns", rptitem.ListFields, False, False, True, True))
+        paramListReport.Add(NewParam("ListColumns", rptitem.ListFields, False, False, True, False))
         paramListReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
 
         paramDetReport.Add(NewParam("ReportColumns", rptitem.ReportFields, False, False, False, False))
@@ -173,7 +175,7 @@ Public Class frmReportDesign
 
         paramMDReport.Add(NewParam("RegrCol", rptitem.GroupByItems, False, False, False, False))
         paramMDReport.Add(NewParam("ReportColumns", rptitem.ReportFields, False, False, False, False))
-        paramMDReport.Add(NewParam("ListColumns", rptitem.ListFields, False, False, True, True))
+        paramMDReport.Add(NewParam("ListColumns", rptitem.ListFields, False, False, True, False))
         paramMDReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
 
         ' A crosstab groups by exactly two fields: the first gives the rows, the second the columns.
@@ -185,17 +187,18 @@ Public Class frmReportDesign
         p.OneElementInFieldsLB = True
         p.OneElementIndex = 1
         paramCTReport.Add(p)
-        paramCTReport.Add(NewParam("ReportColumns", rptitem.ReportFields, True, True, False, False))
+        paramCTReport.Add(NewParam("ReportColumns", rptitem.ReportFields, True, True, False, True))
         paramCTReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
 
         paramCumReport.Add(NewParam("RegrCol", rptitem.GroupByItems, False, False, False, False))
-        paramCumReport.Add(NewParam("ReportColumns", rptitem.ReportFields, True, True, False, False))
+        paramCumReport.Add(NewParam("ReportColumns", rptitem.ReportFields, True, True, False, True))
         paramCumReport.Add(NewParam("ReportFilter", rptitem.FilterFields, True, False, False, False))
     End Sub
 
     ''' <summary>
     ''' combo shows the combo box: the aggregate functions when agregat is True, else the filter
-    ''' types. total shows the column total check box, counter the row counter link.
+    ''' types. total shows the column total check box, counter the row counter link (a count, so
+    ''' only on pages whose fields are aggregated).
     ''' </summary>
     Private Function NewParam(ByVal titlekey As String, ByVal flds As Collection, ByVal combo As Boolean, ByVal agregat As Boolean, ByVal total As Boolean, ByVal counter As Boolean) As clsucSelectionParams
         Dim p As New clsucSelectionParams

@@ -40,6 +40,10 @@ Public Class frmReportMgr
         If MyProject._Skin.GetColorElement("ListView.List.AlternateRowCell.ForeColor", elemc) Then
             cds.SelectionForeColor = Color.FromArgb(elemc(0), elemc(1), elemc(2))
         End If
+        ' The parts left unset take the grid's own font and the window colours.
+        cds.Font = DataGridView1.Font
+        cds.ForeColor = SystemColors.WindowText
+        cds.BackColor = SystemColors.Window
         DataGridView1.DefaultCellStyle = cds
         DataGridView1.RowHeadersDefaultCellStyle = cds
         If MyProject._Skin.GetColorElement("ListView.List.GridColor", elemc) Then
@@ -265,7 +269,7 @@ Public Class frmReportMgr
     Private Sub Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add.Click
         frmReportDesign.rptitem = New MelraRex.clsReportItem
         frmReportDesign.rptitem.ReportType = "list report" 'default report type
-        frmReportDesign.rptitem._SkinId = "reportclassic" 'default skin
+        frmReportDesign.rptitem._SkinId = "ReportClassic" 'default skin
         frmReportDesign.rptitem.PageSize = "A4" 'default page size
         frmReportDesign.rptitem.PageOrientation = "Portrait" 'default orientation
         MyProject.Reports.Add(frmReportDesign.rptitem)

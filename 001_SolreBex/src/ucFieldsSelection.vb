@@ -16,6 +16,8 @@ Public Class ucFieldsSelection
     ''' </summary>
     Public Sub Init(ByRef ucParams As clsucSelectionParams)
         _ucParams = ucParams
+        ' The paths of the page's fields start at the main table.
+        _prj.ds.TableName = _mainTable
         GroupControl1.Text = DW_GetText("SelectFields")
         TreeView1.Nodes.Clear()
         ListBox1.Items.Clear()

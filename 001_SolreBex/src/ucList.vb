@@ -112,7 +112,7 @@ Public Class ucList
                 If XtraMessageBox.Show(frmMain, DW_GetText("DeleteRecord"), DW_GetText("Information"), MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
-                Me.DataGridView1.Rows.Remove(Me.DataGridView1.Rows(e.RowIndex))
+                CType(Me.DataGridView1.Rows(e.RowIndex).DataBoundItem, DataRowView).Delete()
             End If
             ' columnIndex is not set here, so handlers always see 0 for View, Edit and Delete.
             Dim mss As DataGridAction

@@ -120,6 +120,7 @@ Public Class ucListView
         With btn
             .HeaderText = ""
             .Image = Imglist.Images.Item("MonImage")
+            .CellTemplate.Value = .Image
             Dim c(2) As Integer
             If _SkinId.GetColorElement("ListView.List.DefaultCell.BackColor", c) Then .CellTemplate.Style.BackColor = Color.FromArgb(c(0), c(1), c(2))
             .DisplayIndex = 1
@@ -741,7 +742,7 @@ Public Class ucListView
         For i As Integer = ucList1.DataGridView1.Rows.Count - 1 To 0 Step -1
             dgv = ucList1.DataGridView1.Rows(i)
             If dgv.Cells(0).Value = 1 Then
-                ucList1.DataGridView1.Rows.Remove(dgv)
+                CType(dgv.DataBoundItem, DataRowView).Delete()
             End If
         Next
         _parent.DeleteRows()

@@ -200,7 +200,7 @@ Public Class ucReportParameter
         End Select
 
         Dim tFileName As String = ""
-        Dim tFolder As String = Application.StartupPath & "\skins\reports skins\"
+        Dim tFolder As String = Application.StartupPath & "/skins/reports skins/"
 
         ' Foret
         tFileName = "rpt_" & tReportTypeInitials & "_Foret.jpg"

@@ -81,6 +81,9 @@ Namespace Global.QADataLayer
                     Dim da As DbDataAdapter = factory.CreateDataAdapter()
                     da.SelectCommand = CreateCommand(cn, selectSql)
                     Dim cb As DbCommandBuilder = factory.CreateCommandBuilder()
+                    ' Rows are found by their key alone: a form holds the computed columns its table's
+                    ' view returns, which the stored columns of the same name need not match.
+                    cb.ConflictOption = ConflictOption.OverwriteChanges
                     cb.DataAdapter = da
                     ' The adapters name their RowUpdated event each with its own delegate type.
                     Dim rowUpdated As Reflection.EventInfo = da.GetType().GetEvent("RowUpdated")

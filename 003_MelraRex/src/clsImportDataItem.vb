@@ -295,7 +295,7 @@ Public Class clsImportDataItem
         _UpdateWhenExists = False
         For Each mi In Mappings
             If Not mi.TargetField Is String.Empty Then
-                If Not mi.SourceField Is String.Empty Then
+                If Not mi.SourceField = String.Empty Then
                     bf = tbl.GetBoundField(mi.TargetField)
                     If bf.IsIdentity Then
                         _PreserveKey = True
@@ -456,8 +456,8 @@ Public Class clsImportDataItem
         End If
         RaiseEvent ImportEnd()
 
+        ' The target rows stay, with any row errors, until the wizard has reported and cleared them.
         _dtsrc.Clear()
-        _dttar.Clear()
         Return True
 
     End Function

@@ -62,7 +62,13 @@ Public Class clsPDFReport
                         For i As Integer = 0 To _widths.Length - 1
                             ' ListFields is a 1-based Collection, hence i + 1.
                             curItem = ReportBaseClass.ListFields(i + 1)
-                            tblName = ReportBaseClass._parent.ds.GetTableName(curItem.TableName)
+                            ' A master-detail list follows the key from the master down to its
+                            ' child table; a print list follows its own table's keys up.
+                            If LCase(ReportBaseClass.ReportType) = MASTER_DETAIL_REPORT Then
+                                tblName = ReportBaseClass._parent.ds.GetRightTableName(curItem.TableName)
+                            Else
+                                tblName = ReportBaseClass._parent.ds.GetTableName(curItem.TableName)
+                            End If
                             tblItem = ReportBaseClass._parent.GetTable(tblName)
                             bf = tblItem.GetBoundField(curItem.FieldName)
                             ' Size names map to relative units, which are then scaled to
@@ -302,7 +308,8 @@ Public Class clsPDFReport
 
         ' FileMode.Create overwrites the file from an earlier run. The writer must be attached
         ' before Document.Open so the content goes to this stream.
-        writer = iTextSharp.text.pdf.PdfWriter.GetInstance(Document, New FileStream(sapp, FileMode.Create))
+        Dim pdfStream As New FileStream(sapp, FileMode.Create)
+        writer = iTextSharp.text.pdf.PdfWriter.GetInstance(Document, pdfStream)
         writer.ViewerPreferences = 16384
 
 
@@ -341,6 +348,8 @@ Public Class clsPDFReport
         ' Read before Close, while the writer still reports the last page number.
         ReportBaseClass._PageCount = writer.PageNumber
         Document.Close()
+        ' The file is released here, so the next report can write it again at once.
+        pdfStream.Close()
         DataTable = Nothing
         Document = Nothing
         writer = Nothing

@@ -1246,6 +1246,8 @@ Public Class clsProject
         Dim sql, cfield As String
         Dim vwtables As New Collection
 
+        ' The folder helpers read IsModel from the core's current project, which is this one.
+        SetCommonProject(Me)
         ' A project directory is needed for subtypes 1, 4, 5 and 7. The reference database file is
         ' copied only for 1, 2 and 4.
         If projectsubtype = NEW_FROM_SKRATCH Or projectsubtype = UPDATE_NORMAL_PROJECT Or _
@@ -1394,6 +1396,7 @@ Public Class clsProject
     Public Sub SaveTemporary()
         ' The directory rule is the same as in Genere, but a failure is shown in a message box
         ' instead of being logged in dtErrors.
+        SetCommonProject(Me)
         If projectsubtype = NEW_FROM_SKRATCH Or projectsubtype = UPDATE_NORMAL_PROJECT Or projectsubtype = UPDATE_DB_PROJECT Or projectsubtype = 7 Then
             If Not CreateDirectory(ProjectName, ApplicationStartupPath) Then
                 XtraMessageBox.Show(_project.MainForm, DWC_GetText("General"), _

@@ -197,8 +197,8 @@ Module common
         GetCtlBackgroundImage = Nothing
         If mSkinId.GetStringElement(imgtag, scodename) Then
             Try
-                GetCtlBackgroundImage = Image.FromFile(Application.StartupPath + "\skins\application skins\" + _
-            mSkinId.Name + "\images\" & scodename)
+                GetCtlBackgroundImage = Image.FromFile((Application.StartupPath + "\skins\application skins\" + _
+            mSkinId.Name + "\images\" & scodename).Replace("\"c, IO.Path.DirectorySeparatorChar))
             Catch ex As Exception
                 DevExpress.XtraEditors.XtraMessageBox.Show(frmMain, DW_GetText("ImageNotFound") & vbCrLf & Application.StartupPath + "\skins\application skins\" + _
             mSkinId.Name + "\images\" & scodename, DW_GetText("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)

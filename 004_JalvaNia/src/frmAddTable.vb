@@ -71,6 +71,6 @@ Partial Public Class frmAddTable
             ' Records the first name so a later rename has something to compare against.
             _table._oldname = _table.TableName
         End If
-        Me.Close()
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 End Class

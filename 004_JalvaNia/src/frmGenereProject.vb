@@ -72,7 +72,7 @@ Public Class frmGenereProject
 
         Dim Pr As New Process
         Pr.StartInfo.UseShellExecute = True
-        Pr.StartInfo.FileName = Application.StartupPath & "\SolreBex.exe"
+        Pr.StartInfo.FileName = IO.Path.Combine(Application.StartupPath, "SolreBex.exe")
         If _project.IsModel = True Then
             Pr.StartInfo.Arguments = "modelyes " & _project.ProjectName & ".qap"
         Else

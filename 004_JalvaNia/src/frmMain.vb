@@ -458,7 +458,7 @@ Public Class frmMain
                         pname = Repository.modelFullName
                         Repository = Nothing
                     Else
-                        .InitialDirectory = Application.StartupPath & "\projects\"
+                        .InitialDirectory = Application.StartupPath & "\Projects\"
                         If .ShowDialog = Windows.Forms.DialogResult.OK Then
                             pname = .FileName
                         End If
@@ -761,8 +761,7 @@ Public Class frmMain
         frmAddTable._project = _project
         frmAddTable._new = True
 
-        frmAddTable.ShowDialog()
-        Addtable(frmAddTable._table)
+        If frmAddTable.ShowDialog() = Windows.Forms.DialogResult.OK Then Addtable(frmAddTable._table)
     End Sub
 
     Private Sub Addtable(ByRef _table As MelraRex.clsTable)

@@ -268,9 +268,9 @@ Public Class ucFieldsSelectionTarget
                 _field = New clsField
             End If
 
-            _dispField = _prj.ds.GetfullFieldName(_lbsrc._path, CStr(_lbsrc.ListBox1.SelectedItem).ToString)
+            _dispField = _prj.ds.GetfullFieldName(_lbsrc._path, _lbsrc.ListBox1.SelectedItem.ToString)
             ListBox1.Items.Add(New DevExpress.XtraEditors.Controls.ImageListBoxItem(_dispField, 0))
-            _field.FieldName = CStr(_lbsrc.ListBox1.SelectedItem).ToString
+            _field.FieldName = _lbsrc.ListBox1.SelectedItem.ToString
             _field.TableName = _lbsrc._path
 
             _prj.ds.GetFieldType(_field)

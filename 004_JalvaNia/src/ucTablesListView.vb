@@ -58,11 +58,14 @@ Public Class ucTablesListView
                 End If
                 Me._project.RemoveTable(_table.TableName)
                 ' Removes the selected row, which assumes it is the table just removed from the
-                ' project.
-                TablesListBox.Items.RemoveAt(TablesListBox.SelectedIndex)
+                ' project. Removing it clears the selection, so its index is kept; when the last
+                ' row went, the new last row is selected.
+                Dim nindx As Integer = TablesListBox.SelectedIndex
+                TablesListBox.Items.RemoveAt(nindx)
                 If _project.Tables.Count > 0 Then
-                    If _project.CurrentTableIndex - 1 = _project.Tables.Count Then
-                        _project.CurrentTableIndex = _project.Tables.Count
+                    _project.CurrentTableIndex = nindx
+                    If _project.CurrentTableIndex = _project.Tables.Count Then
+                        _project.CurrentTableIndex = _project.Tables.Count - 1
                     End If
                     TablesListBox.SelectedIndex = _project.CurrentTableIndex
                 Else

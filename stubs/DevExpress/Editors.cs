@@ -150,18 +150,14 @@ namespace DevExpress.XtraEditors
 
     public class TrackBarControl : TrackBar
     {
-        public TrackBarControl() { Properties = new RepositoryItemTrackBar(this); }
+        // Mono's TrackBar raises ValueChanged without calling OnValueChanged, so the event is
+        // followed rather than the method overridden.
+        public TrackBarControl() { Properties = new RepositoryItemTrackBar(this); ValueChanged += (s, e) => { if (EditValueChanged != null) EditValueChanged(this, e); }; }
         public RepositoryItemTrackBar Properties { get; }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public event EventHandler EditValueChanged;
         public new int Value { get { return base.Value; } set { base.Value = Math.Max(Minimum, Math.Min(Maximum, value)); } }
         public object EditValue { get { return Value; } set { Value = Convert.ToInt32(value); } }
-
-        protected override void OnValueChanged(EventArgs e)
-        {
-            base.OnValueChanged(e);
-            if (EditValueChanged != null) EditValueChanged(this, e);
-        }
     }
 
     // A panel of radio buttons, one per item; a click on a button is a click on the group.
@@ -184,6 +180,13 @@ namespace DevExpress.XtraEditors
                 for (int i = 0; i < Controls.Count; i++) ((RadioButton)Controls[i]).Checked = i == value;
                 if (SelectedIndexChanged != null) SelectedIndexChanged(this, EventArgs.Empty);
             }
+        }
+
+        // As in DevExpress, the group's text is the value of the selected item.
+        public override string Text
+        {
+            get { return selectedIndex >= 0 && selectedIndex < Properties.Items.Count ? Convert.ToString(Properties.Items[selectedIndex].Value) : ""; }
+            set { base.Text = value; }
         }
 
         internal void CreateButtons()

@@ -111,7 +111,7 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
             Dim cn As OleDbConnection = Open()
             If cn.Workbook IsNot Nothing Then Return JetWorkbook.Select(cn.Workbook, _text).CreateDataReader()
-            Return Run(Function(c) CType(c.ExecuteReader(behavior), DbDataReader))
+            Return Run(Function(c) CType(New JetDataReader(c.ExecuteReader(behavior), _text), DbDataReader))
         End Function
 
         Private Function Open() As OleDbConnection

@@ -1,0 +1,418 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports MelraRex
+Imports JalvaNia
+
+''' <summary>
+''' The designer's model editing as its ribbon buttons run it: tables, fields and their options,
+''' relations, and the customisation of forms and lists. Each test starts a new empty application
+''' in a main window (start tile 1) and calls the handlers the buttons are wired to; dialogs that
+''' open on the way are answered from a timer, as a user would answer them.
+''' </summary>
+<Collection("Designer")>
+Public Class ModelEditingTests
+
+    Private Shared Function CallPrivate(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim m As MethodInfo = obj.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Try
+            Return m.Invoke(obj, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Private Shared Sub Click(ByVal f As frmMain, ByVal handler As String)
+        CallPrivate(f, handler, f, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; each dialog that opens meanwhile is passed to answer once it is shown. Message
+    ''' boxes are closed with boxResult, and their texts are returned.
+    ''' </summary>
+    Private Shared Function WithDialogs(ByVal action As Action, ByVal answer As Action(Of Form), Optional ByVal boxResult As DialogResult = DialogResult.Yes) As List(Of String)
+        Dim seen As New List(Of Form), boxes As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If frm.Modal AndAlso frm.Visible AndAlso Not seen.Contains(frm) Then
+                                       seen.Add(frm)
+                                       ' The designer reuses default instances, so a form is new
+                                       ' again once hidden.
+                                       Dim hidden As EventHandler = Nothing
+                                       hidden = Sub()
+                                                    seen.Remove(frm)
+                                                    RemoveHandler frm.VisibleChanged, hidden
+                                                End Sub
+                                       AddHandler frm.VisibleChanged, hidden
+                                       If frm.GetType().Name = "MessageBoxForm" Then
+                                           boxes.Add(String.Join(" ", frm.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
+                                           frm.DialogResult = boxResult
+                                       ElseIf answer IsNot Nothing Then
+                                           answer(frm)
+                                       End If
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        Return boxes
+    End Function
+
+    ''' <summary>
+    ''' A main window with a new empty application, as start tile 1 makes it, on the Database tab.
+    ''' </summary>
+    Private Shared Function NewApplication() As frmMain
+        Dim f As New frmMain
+        f.CreateControl()
+        CallPrivate(f, "Init_Forms_and_Controls")
+        CallPrivate(f, "Attach", f.ucApp)
+        CallPrivate(f, "RequestNewApplication", 1)
+        f.Project.ApplicationStartupPath = AppDomain.CurrentDomain.BaseDirectory
+        Return f
+    End Function
+
+    Private Shared Function NewTable(ByVal f As frmMain, ByVal name As String) As clsTable
+        WithDialogs(Sub() Click(f, "NewTButton_Click"),
+                    Sub(dlg)
+                        Dim a As frmAddTable = CType(dlg, frmAddTable)
+                        a.txtTableName.Text = name
+                        a.OkButton.PerformClick()
+                    End Sub)
+        Return f.Project.GetTable(name)
+    End Function
+
+    Private Shared Function SaveAndLoad(ByVal f As frmMain) As clsProject
+        Dim file As String = Path.Combine(Path.GetTempPath(), "designer_" & Guid.NewGuid().ToString("N") & ".qap")
+        f.Project.ProjectName = "Designer"
+        f.Project._FullFilename = file
+        f.Project.Save()
+        Dim loaded As New clsProject
+        loaded.ApplicationStartupPath = AppDomain.CurrentDomain.BaseDirectory
+        Assert.True(loaded.Load(file))
+        IO.File.Delete(file)
+        Return loaded
+    End Function
+
+    Private Shared Sub QuickField(ByVal f As frmMain, ByVal name As String, ByVal handler As String, Optional ByVal answer As Action(Of Form) = Nothing)
+        f.fieldTextBox.TextBoxText = name
+        f.labelTextBox.TextBoxText = name & " label"
+        WithDialogs(Sub() Click(f, handler), answer)
+    End Sub
+
+    <Fact>
+    Public Sub QuickFieldsOfEachTypeGetTheirClassDeclarationAndOptions()
+        Dim f As frmMain = NewApplication()
+        Dim tbl As clsTable = NewTable(f, "Clients")
+        QuickField(f, "Nom", "NewTextField_Click")
+        QuickField(f, "Debut", "NewDateField_Click")
+        QuickField(f, "Photo", "NewImageField_Click")
+        QuickField(f, "Qte", "NewNumericField_Click")
+        QuickField(f, "Prix", "NewDecimalField_Click")
+        QuickField(f, "Actif", "NewYesNoField_Click")
+        ' The hyperlink shows the name; the list gets a new value list; the calculation is built in
+        ' the expression editor from the fields it offers.
+        QuickField(f, "Site", "NewHyperlinkField_Click",
+                   Sub(dlg)
+                       Dim o As frmFieldOptions = CType(dlg, frmFieldOptions)
+                       o.txtVarValue.SelectedItem = "Nom"
+                       o.Close()
+                   End Sub)
+        QuickField(f, "Ville", "NewCBField_Click",
+                   Sub(dlg)
+                       Dim o As frmFieldOptions = CType(dlg, frmFieldOptions)
+                       o.txtListName.Text = "Villes"
+                       CallPrivate(o, "btnListCreation_Click", o, EventArgs.Empty)
+                       o.Close()
+                   End Sub)
+        QuickField(f, "Total", "NewCalculatedField_Click",
+                   Sub(dlg)
+                       If TypeOf dlg Is frmCalculation Then
+                           Dim c As frmCalculation = CType(dlg, frmCalculation)
+                           c.ListBox1.SelectedIndex = c.ListBox1.Items.IndexOf("Prix")
+                           CallPrivate(c, "ListBox1_DoubleClick", c, EventArgs.Empty)
+                           c.TextBox1.Text &= "*2"
+                           c.OkButton.PerformClick()
+                       Else
+                           dlg.Close()
+                       End If
+                   End Sub)
+
+        Dim expected() As String = {"Id", "BoundField", "[Id] COUNTER",
+                                    "Nom", "BoundField", "[Nom] TEXT(255)",
+                                    "Debut", "CalendarBoundField", "[Debut] DATE",
+                                    "Photo", "ImageBoundField", "[Photo] IMAGE",
+                                    "Qte", "BoundField", "[Qte] Number",
+                                    "Prix", "BoundField", "[Prix] DECIMAL(18,2)",
+                                    "Actif", "CBBoundField", "[Actif] BIT",
+                                    "Site", "LinkBoundField", "[Site] LONGTEXT",
+                                    "Ville", "LBBoundField", "[Ville] INTEGER",
+                                    "Total", "BoundField", "[Total] DECIMAL(18,2)"}
+        Dim loaded As clsTable = SaveAndLoad(f).GetTable("Clients")
+        For Each t As clsTable In {tbl, loaded}
+            Assert.Equal(expected.Length \ 3, t.Fields.Count)
+            For i As Integer = 0 To expected.Length - 1 Step 3
+                Dim bf As BoundField = t.Fields(i \ 3 + 1)
+                Assert.Equal(expected(i), bf.DataField)
+                Assert.Equal(expected(i + 1), bf.GetType().Name)
+                Assert.Equal(expected(i + 2), bf.GetSQLDeclaration())
+            Next
+            Assert.Equal("Nom", CType(t.GetBoundField("Site"), LinkBoundField).DisplayMember)
+            Assert.Equal("Villes", CType(t.GetBoundField("Ville"), LBBoundField).TableName)
+            Assert.True(t.GetBoundField("Total").IsComputed)
+            Assert.Equal("Clients.Prix*2", t.GetBoundField("Total").Expression)
+        Next
+        Assert.NotNull(f.Project.GetTable("Villes"))
+        Assert.NotNull(f.Project.GetRelation("Clients", "Ville"))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ModifyRenamesAndRetypesOnlyNewFields()
+        Dim f As frmMain = NewApplication()
+        Dim tbl As clsTable = NewTable(f, "Clients")
+        QuickField(f, "Nom", "NewTextField_Click")
+        f.ucDB.fieldTextBox.Text = "Naissance"
+        f.ucDB.labelTextBox.Text = "Born on"
+        f.ucDB.TypeTextBox.SelectedItem = DW_GetText("date")
+        CallPrivate(f.ucDB, "modifyButton_Click", f.ucDB, EventArgs.Empty)
+        Dim bf As BoundField = tbl.Fields(2)
+        Assert.IsType(Of CalendarBoundField)(bf)
+        Assert.Equal("Naissance", bf.DataField)
+        Assert.Equal("Born on", bf.HeaderText)
+        Assert.Equal("[Naissance] DATE", bf.GetSQLDeclaration())
+
+        ' A field that is already in the database keeps its type, with a warning.
+        bf._new = False
+        f.ucDB.TypeTextBox.SelectedItem = DW_GetText("numeric")
+        Dim boxes As List(Of String) = WithDialogs(Sub() CallPrivate(f.ucDB, "modifyButton_Click", f.ucDB, EventArgs.Empty), Nothing, DialogResult.OK)
+        Assert.Single(boxes)
+        Assert.Same(bf, tbl.Fields(2))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub FieldsMoveAndDeleteInGridAndTable()
+        Dim f As frmMain = NewApplication()
+        Dim tbl As clsTable = NewTable(f, "Clients")
+        For Each n As String In {"A", "B", "C"}
+            QuickField(f, n, "NewTextField_Click")
+        Next
+        ' C is the current row: up twice, down once.
+        Click(f, "UpFButton_Click")
+        Click(f, "UpFButton_Click")
+        Click(f, "DownFButton_Click")
+        Dim names = Function() String.Join(",", tbl.Fields.Cast(Of BoundField)().Select(Function(b) b.DataField))
+        Dim rows = Function() String.Join(",", f.ucDB.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("FieldName").Value)))
+        Assert.Equal("Id,A,C,B", names())
+        Assert.Equal(names(), rows())
+        Assert.Equal(2, f.ucDB.DataGridView1.CurrentRow.Index)
+        Click(f, "DeleteFButton_Click")
+        Assert.Equal("Id,A,B", names())
+        Assert.Equal(names(), rows())
+        ' The primary key stays.
+        f.ucDB.DataGridView1.CurrentCell = f.ucDB.DataGridView1.Rows(0).Cells(0)
+        f.ucDB.DeleteField()
+        Assert.Equal("Id,A,B", names())
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TablesNewEditMoveAndDelete()
+        Dim f As frmMain = NewApplication()
+        For Each n As String In {"A", "B", "C"}
+            NewTable(f, n)
+        Next
+        Dim names = Function() String.Join(",", f.Project.Tables.Cast(Of clsTable)().Select(Function(t) t.TableName))
+        Dim rows = Function() String.Join(",", f.ucTables.TablesListBox.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
+        ' A second table with a name in use is refused.
+        Dim boxes As List(Of String) = WithDialogs(Sub() Click(f, "NewTButton_Click"),
+                                                   Sub(dlg)
+                                                       Dim a As frmAddTable = CType(dlg, frmAddTable)
+                                                       a.txtTableName.Text = "A"
+                                                       a.BeginInvoke(New MethodInvoker(Sub()
+                                                                                           a.OkButton.PerformClick()
+                                                                                           a.txtTableName.Text = "D"
+                                                                                           a.OkButton.PerformClick()
+                                                                                       End Sub))
+                                                   End Sub, DialogResult.OK)
+        Assert.Single(boxes)
+        Assert.Equal("A,B,C,D", names())
+
+        f.ucTables.TablesListBox.SelectedIndex = 1
+        WithDialogs(Sub() Click(f, "EditTButton_Click"),
+                    Sub(dlg)
+                        Dim a As frmAddTable = CType(dlg, frmAddTable)
+                        a.txtTableName.Text = "Bee"
+                        a.OkButton.PerformClick()
+                    End Sub)
+        f.ucTables.TablesListBox.SelectedIndex = 3
+        Click(f, "UpTButton_Click")
+        Assert.Equal("A,Bee,D,C", names())
+        Assert.Equal(names(), rows())
+        Assert.Equal(2, f.Project.CurrentTableIndex)
+
+        ' Deleting the last table selects the one before it.
+        f.ucTables.TablesListBox.SelectedIndex = 3
+        WithDialogs(Sub() Click(f, "DeleteTButton_Click"), Nothing, DialogResult.Yes)
+        Assert.Equal("A,Bee,D", names())
+        Assert.Equal(names(), rows())
+        Assert.Equal(2, f.Project.CurrentTableIndex)
+        Assert.Equal(2, f.ucTables.TablesListBox.SelectedIndex)
+        f.Dispose()
+    End Sub
+
+    Private Shared Sub NewRelation(ByVal f As frmMain, ByVal tbl As String, ByVal col As String, ByVal parent As String)
+        WithDialogs(Sub() Click(f, "NewRButton_Click"),
+                    Sub(dlg)
+                        Dim r As frmRelationShip = CType(dlg, frmRelationShip)
+                        r.cbTable.SelectedItem = tbl
+                        r.cbColumn.SelectedItem = col
+                        r.cbLinkedTable.SelectedItem = parent
+                        r.OkButton.PerformClick()
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RelationNewAndDeleteInProjectSchemaAndGrid()
+        Dim f As frmMain = NewApplication()
+        NewTable(f, "Clients")
+        NewTable(f, "Orders")
+        QuickField(f, "ClientId", "NewNumericField_Click")
+        NewRelation(f, "Orders", "ClientId", "Clients")
+
+        Dim rel As clsRelation = f.Project.GetRelation("Orders", "ClientId")
+        Assert.Equal("Clients", rel.ParentTableName)
+        Assert.Equal("Id", rel.ParentColumnName)
+        Assert.Equal("Clients", f.Project.ds.GetForeignKey("Orders", "ClientId").RelatedTable.TableName)
+        Assert.Equal(1, f.ucDB.DataGridView2.Rows.Count)
+        Dim saved As clsRelation = SaveAndLoad(f).GetRelation("Orders", "ClientId")
+        Assert.Equal("Clients", saved.ParentTableName)
+
+        ' A second relation from the same column is refused.
+        Dim boxes As List(Of String) = WithDialogs(Sub() Click(f, "NewRButton_Click"),
+                    Sub(dlg)
+                        Dim r As frmRelationShip = CType(dlg, frmRelationShip)
+                        r.cbColumn.SelectedItem = "ClientId"
+                        r.cbLinkedTable.SelectedItem = "Orders"
+                        r.BeginInvoke(New MethodInvoker(Sub()
+                                                            r.OkButton.PerformClick()
+                                                            r.Close()
+                                                        End Sub))
+                    End Sub, DialogResult.OK)
+        Assert.Single(boxes)
+        Assert.Equal(1, f.Project.Relations.Count)
+
+        f.ucDB.DataGridView2.CurrentCell = f.ucDB.DataGridView2.Rows(0).Cells(0)
+        Click(f, "DeleteRButton_Click")
+        Assert.Null(f.Project.GetRelation("Orders", "ClientId"))
+        Assert.Null(f.Project.ds.GetForeignKey("Orders", "ClientId"))
+        Assert.Equal(0, f.ucDB.DataGridView2.Rows.Count)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DeletingATableWithARelationIsRefused()
+        Dim f As frmMain = NewApplication()
+        NewTable(f, "Clients")
+        NewTable(f, "Orders")
+        QuickField(f, "ClientId", "NewNumericField_Click")
+        NewRelation(f, "Orders", "ClientId", "Clients")
+        ' Orders holds the relation's foreign key.
+        f.ucTables.TablesListBox.SelectedIndex = 1
+        Dim boxes As List(Of String) = WithDialogs(Sub() Click(f, "DeleteTButton_Click"), Nothing, DialogResult.Yes)
+        Assert.Equal(2, boxes.Count)
+        Assert.Equal(2, f.Project.Tables.Count)
+        Assert.Equal(2, f.ucTables.TablesListBox.Items.Count)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ListTypeTitlesAndSearchFieldsAreSavedAndLoadedBack()
+        Dim f As frmMain = NewApplication()
+        Dim tbl As clsTable = NewTable(f, "Clients")
+        QuickField(f, "Nom", "NewTextField_Click")
+        QuickField(f, "Photo", "NewImageField_Click")
+        CallPrivate(f, "Attach", f.ucCustom)
+        WithDialogs(Sub() Click(f, "FormTitleButton_Click"),
+                    Sub(dlg)
+                        Dim t As frmTitle = CType(dlg, frmTitle)
+                        t.txtTitle.Text = "Client "
+                        t.txtTitle.SelectionStart = t.txtTitle.Text.Length
+                        t.cbFields.SelectedItem = "Nom"
+                        t.AddVarbtn.PerformClick()
+                        t.DialogResult = DialogResult.OK
+                    End Sub)
+        Assert.Equal("Client $Nom$", tbl.FormTitle)
+        Assert.Equal(tbl.FormTitle, f.ucCustom.LabelControl1.Text)
+
+        f.ucCustom.XtraTabControl1.SelectedTabPageIndex = 1
+        Click(f, "CardsViewButton_Click")
+        Assert.Equal("CardsGallery", tbl.ListType)
+        Click(f, "ImgGalleryButton_Click")
+        Assert.Equal("ImagesGallery", tbl.ListType)
+        WithDialogs(Sub() Click(f, "ListTitleButton_Click"),
+                    Sub(dlg)
+                        CType(dlg, frmTitle).txtTitle.Text = "All clients"
+                        dlg.DialogResult = DialogResult.OK
+                    End Sub)
+
+        ' A search field, added from the fields of the table.
+        f.ucCustom.XtraTabControl1.SelectedTabPageIndex = 2
+        f.ucCustom.RefreshPanel()
+        Dim src As ucTableFieldsSelection = f.ucCustom.UcFiltersView.UcTableFieldsSelection1
+        CallPrivate(src, "TreeView1_AfterSelect", src.TreeView1, New TreeViewEventArgs(src.TreeView1.Nodes(0)))
+        src.ListBox1.SelectedIndex = src.ListBox1.Items.IndexOf("Nom")
+        CallPrivate(f.ucCustom.UcFiltersView.UcFieldsSelectionTarget1, "Button2_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("Nom", CType(tbl.SearchFields(1), clsField).FieldName)
+
+        Dim loaded As clsTable = SaveAndLoad(f).GetTable("Clients")
+        Assert.Equal("Client $Nom$", loaded.FormTitle)
+        Assert.Equal("All clients", loaded.ListTitle)
+        Assert.Equal("ImagesGallery", loaded.ListType)
+        Assert.Equal("Nom", CType(loaded.SearchFields(1), clsField).FieldName)
+
+        ' Back to the normal list, which drops the chosen list fields.
+        tbl.ListFields.Add(New clsField With {.FieldName = "Nom", .TableName = "Clients"})
+        f.ucCustom.XtraTabControl1.SelectedTabPageIndex = 0
+        Click(f, "ListViewButton_Click")
+        Assert.Equal("NormalList", tbl.ListType)
+        Assert.Equal(0, tbl.ListFields.Count)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub FormLayoutIsSavedAndLoadedBack()
+        Dim f As frmMain = NewApplication()
+        Dim tbl As clsTable = NewTable(f, "Clients")
+        QuickField(f, "Nom", "NewTextField_Click")
+        QuickField(f, "Photo", "NewImageField_Click")
+        CallPrivate(f, "Attach", f.ucCustom)
+        WithDialogs(Sub() Click(f, "FormViewButton_Click"),
+                    Sub(dlg)
+                        Dim c As frmCustomiseForm = CType(dlg, frmCustomiseForm)
+                        c.RadioGroup1.SelectedIndex = 1
+                        c.ComboBoxEdit1.SelectedIndex = 1
+                        c.Rightbtn.PerformClick()
+                        c.RadioGroup2.SelectedIndex = 1
+                        c.ComboBoxEdit1.SelectedIndex = 2
+                        c.TrackBarControl2.Value = 5
+                        c.Close()
+                    End Sub)
+        Assert.Equal(2, tbl.ColsCount)
+        Assert.Equal(5, tbl.GetBoundField("Photo")._Height)
+        Dim loaded As clsTable = SaveAndLoad(f).GetTable("Clients")
+        Assert.Equal(2, loaded.ColsCount)
+        Assert.Equal(2, loaded.GetBoundField("Nom").StartCol)
+        Assert.Equal("up", loaded.GetBoundField("Nom").HeaderPosition)
+        Assert.Equal(5, loaded.GetBoundField("Photo")._Height)
+        f.Dispose()
+    End Sub
+
+End Class
