@@ -80,6 +80,9 @@ Namespace Global.QADataLayer
                 Using cn As DbConnection = CreateConnection()
                     Dim da As DbDataAdapter = factory.CreateDataAdapter()
                     da.SelectCommand = CreateCommand(cn, selectSql)
+                    ' A row the database refuses keeps its message in RowError, which the callers
+                    ' list (HasErrors, GetErrors), and the other rows are still written.
+                    da.ContinueUpdateOnError = True
                     Dim cb As DbCommandBuilder = factory.CreateCommandBuilder()
                     ' Rows are found by their key alone: a form holds the computed columns its table's
                     ' view returns, which the stored columns of the same name need not match.

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports MelraRex
 Imports JalvaNia
@@ -13,78 +12,38 @@ Imports JalvaNia
 <Collection("Designer")>
 Public Class ModelEditingTests
 
-    Private Shared Function CallPrivate(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Dim m As MethodInfo = obj.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Try
-            Return m.Invoke(obj, args)
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Function
-
-    Private Shared Sub Click(ByVal f As frmMain, ByVal handler As String)
-        CallPrivate(f, handler, f, EventArgs.Empty)
-    End Sub
-
     ''' <summary>
-    ''' Runs action; each dialog that opens meanwhile is passed to answer once it is shown. Message
-    ''' boxes are closed with boxResult, and their texts are returned.
+    ''' Runs action; each dialog that opens meanwhile is passed to answer once it is shown, and
+    ''' again when it is shown again, since the designer reuses default instances. Message boxes are
+    ''' closed with boxResult, and their texts are returned.
     ''' </summary>
     Private Shared Function WithDialogs(ByVal action As Action, ByVal answer As Action(Of Form), Optional ByVal boxResult As DialogResult = DialogResult.Yes) As List(Of String)
-        Dim seen As New List(Of Form), boxes As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If frm.Modal AndAlso frm.Visible AndAlso Not seen.Contains(frm) Then
-                                       seen.Add(frm)
-                                       ' The designer reuses default instances, so a form is new
-                                       ' again once hidden.
-                                       Dim hidden As EventHandler = Nothing
-                                       hidden = Sub()
-                                                    seen.Remove(frm)
-                                                    RemoveHandler frm.VisibleChanged, hidden
-                                                End Sub
-                                       AddHandler frm.VisibleChanged, hidden
-                                       If frm.GetType().Name = "MessageBoxForm" Then
-                                           boxes.Add(String.Join(" ", frm.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
-                                           frm.DialogResult = boxResult
-                                       ElseIf answer IsNot Nothing Then
-                                           answer(frm)
-                                       End If
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-        Return boxes
+        Return AnswerDialogsWhile(action, answer, boxResult, True)
     End Function
 
     ''' <summary>
     ''' A main window with a new empty application, as start tile 1 makes it, on the Database tab.
     ''' </summary>
     Private Shared Function NewApplication() As frmMain
-        Dim f As New frmMain
-        f.CreateControl()
-        CallPrivate(f, "Init_Forms_and_Controls")
-        CallPrivate(f, "Attach", f.ucApp)
+        Dim f As frmMain = NewMainWindow()
         CallPrivate(f, "RequestNewApplication", 1)
-        f.Project.ApplicationStartupPath = AppDomain.CurrentDomain.BaseDirectory
+        f.Project.ApplicationStartupPath = Home
         Return f
     End Function
 
+    ''' <summary>
+    ''' Answers the table dialog with the name and confirms it.
+    ''' </summary>
+    Private Shared Function NameTheTable(ByVal name As String) As Action(Of Form)
+        Return Sub(dlg)
+                   Dim a As frmAddTable = CType(dlg, frmAddTable)
+                   a.txtTableName.Text = name
+                   a.OkButton.PerformClick()
+               End Sub
+    End Function
+
     Private Shared Function NewTable(ByVal f As frmMain, ByVal name As String) As clsTable
-        WithDialogs(Sub() Click(f, "NewTButton_Click"),
-                    Sub(dlg)
-                        Dim a As frmAddTable = CType(dlg, frmAddTable)
-                        a.txtTableName.Text = name
-                        a.OkButton.PerformClick()
-                    End Sub)
+        WithDialogs(Sub() Click(f, "NewTButton_Click"), NameTheTable(name))
         Return f.Project.GetTable(name)
     End Function
 
@@ -93,9 +52,7 @@ Public Class ModelEditingTests
         f.Project.ProjectName = "Designer"
         f.Project._FullFilename = file
         f.Project.Save()
-        Dim loaded As New clsProject
-        loaded.ApplicationStartupPath = AppDomain.CurrentDomain.BaseDirectory
-        Assert.True(loaded.Load(file))
+        Dim loaded As clsProject = LoadProjectFile(file)
         IO.File.Delete(file)
         Return loaded
     End Function
@@ -105,6 +62,18 @@ Public Class ModelEditingTests
         f.labelTextBox.TextBoxText = name & " label"
         WithDialogs(Sub() Click(f, handler), answer)
     End Sub
+
+    ''' <summary>
+    ''' The table Clients with its text field Nom and its image field Photo, then the tab that
+    ''' customises forms and lists. Returns Clients.
+    ''' </summary>
+    Private Shared Function ClientsWithNameAndPhotoToCustomise(ByVal f As frmMain) As clsTable
+        Dim tbl As clsTable = NewTable(f, "Clients")
+        QuickField(f, "Nom", "NewTextField_Click")
+        QuickField(f, "Photo", "NewImageField_Click")
+        CallPrivate(f, "Attach", f.ucCustom)
+        Return tbl
+    End Function
 
     <Fact>
     Public Sub QuickFieldsOfEachTypeGetTheirClassDeclarationAndOptions()
@@ -246,12 +215,7 @@ Public Class ModelEditingTests
         Assert.Equal("A,B,C,D", names())
 
         f.ucTables.TablesListBox.SelectedIndex = 1
-        WithDialogs(Sub() Click(f, "EditTButton_Click"),
-                    Sub(dlg)
-                        Dim a As frmAddTable = CType(dlg, frmAddTable)
-                        a.txtTableName.Text = "Bee"
-                        a.OkButton.PerformClick()
-                    End Sub)
+        WithDialogs(Sub() Click(f, "EditTButton_Click"), NameTheTable("Bee"))
         f.ucTables.TablesListBox.SelectedIndex = 3
         Click(f, "UpTButton_Click")
         Assert.Equal("A,Bee,D,C", names())
@@ -279,13 +243,20 @@ Public Class ModelEditingTests
                     End Sub)
     End Sub
 
-    <Fact>
-    Public Sub RelationNewAndDeleteInProjectSchemaAndGrid()
-        Dim f As frmMain = NewApplication()
+    ''' <summary>
+    ''' The tables Clients and Orders, and the relation of Orders.ClientId to Clients.
+    ''' </summary>
+    Private Shared Sub OrdersLinkedToClients(ByVal f As frmMain)
         NewTable(f, "Clients")
         NewTable(f, "Orders")
         QuickField(f, "ClientId", "NewNumericField_Click")
         NewRelation(f, "Orders", "ClientId", "Clients")
+    End Sub
+
+    <Fact>
+    Public Sub RelationNewAndDeleteInProjectSchemaAndGrid()
+        Dim f As frmMain = NewApplication()
+        OrdersLinkedToClients(f)
 
         Dim rel As clsRelation = f.Project.GetRelation("Orders", "ClientId")
         Assert.Equal("Clients", rel.ParentTableName)
@@ -320,10 +291,7 @@ Public Class ModelEditingTests
     <Fact>
     Public Sub DeletingATableWithARelationIsRefused()
         Dim f As frmMain = NewApplication()
-        NewTable(f, "Clients")
-        NewTable(f, "Orders")
-        QuickField(f, "ClientId", "NewNumericField_Click")
-        NewRelation(f, "Orders", "ClientId", "Clients")
+        OrdersLinkedToClients(f)
         ' Orders holds the relation's foreign key.
         f.ucTables.TablesListBox.SelectedIndex = 1
         Dim boxes As List(Of String) = WithDialogs(Sub() Click(f, "DeleteTButton_Click"), Nothing, DialogResult.Yes)
@@ -336,10 +304,7 @@ Public Class ModelEditingTests
     <Fact>
     Public Sub ListTypeTitlesAndSearchFieldsAreSavedAndLoadedBack()
         Dim f As frmMain = NewApplication()
-        Dim tbl As clsTable = NewTable(f, "Clients")
-        QuickField(f, "Nom", "NewTextField_Click")
-        QuickField(f, "Photo", "NewImageField_Click")
-        CallPrivate(f, "Attach", f.ucCustom)
+        Dim tbl As clsTable = ClientsWithNameAndPhotoToCustomise(f)
         WithDialogs(Sub() Click(f, "FormTitleButton_Click"),
                     Sub(dlg)
                         Dim t As frmTitle = CType(dlg, frmTitle)
@@ -390,10 +355,7 @@ Public Class ModelEditingTests
     <Fact>
     Public Sub FormLayoutIsSavedAndLoadedBack()
         Dim f As frmMain = NewApplication()
-        Dim tbl As clsTable = NewTable(f, "Clients")
-        QuickField(f, "Nom", "NewTextField_Click")
-        QuickField(f, "Photo", "NewImageField_Click")
-        CallPrivate(f, "Attach", f.ucCustom)
+        Dim tbl As clsTable = ClientsWithNameAndPhotoToCustomise(f)
         WithDialogs(Sub() Click(f, "FormViewButton_Click"),
                     Sub(dlg)
                         Dim c As frmCustomiseForm = CType(dlg, frmCustomiseForm)

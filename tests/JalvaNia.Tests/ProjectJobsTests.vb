@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Mono.Data.Sqlite
 Imports MelraRex
@@ -13,58 +12,17 @@ Imports JalvaNia
 <Collection("Designer")>
 Public Class ProjectJobsTests
 
-    Private Shared ReadOnly Home As String = AppDomain.CurrentDomain.BaseDirectory
-
-    Private Shared Function CallPrivate(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Dim m As MethodInfo = obj.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Try
-            Return m.Invoke(obj, args)
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Function
-
-    Private Shared Sub Click(ByVal f As frmMain, ByVal handler As String)
-        CallPrivate(f, handler, f, EventArgs.Empty)
-    End Sub
-
     ''' <summary>
     ''' Runs action; each modal form that opens meanwhile is passed to answer once it is shown,
     ''' and message boxes are closed with OK. Returns the texts of the message boxes.
     ''' </summary>
     Private Shared Function WithDialogs(ByVal action As Action, ByVal answer As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of Form), boxes As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If frm.Modal AndAlso frm.Visible AndAlso Not seen.Contains(frm) Then
-                                       seen.Add(frm)
-                                       If frm.GetType().Name = "MessageBoxForm" Then
-                                           boxes.Add(String.Join(" ", frm.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
-                                           frm.DialogResult = DialogResult.OK
-                                       ElseIf answer IsNot Nothing Then
-                                           answer(frm)
-                                       End If
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-        Return boxes
+        Return AnswerDialogsWhile(action, answer, DialogResult.OK, False)
     End Function
 
     ''' <summary>A main window on the start page, where the tile ntype is chosen.</summary>
     Private Shared Function StartTile(ByVal ntype As Integer, Optional ByVal answer As Action(Of Form) = Nothing) As frmMain
-        Dim f As New frmMain
-        f.CreateControl()
-        CallPrivate(f, "Init_Forms_and_Controls")
-        CallPrivate(f, "Attach", f.ucApp)
+        Dim f As frmMain = NewMainWindow()
         WithDialogs(Sub() CallPrivate(f, "RequestNewApplication", ntype), answer)
         f.Project.ApplicationStartupPath = Home
         Return f
@@ -159,6 +117,11 @@ Public Class ProjectJobsTests
         Return rows
     End Function
 
+    ''' <summary>A project name of its own: prefix and eight characters of a new id.</summary>
+    Private Shared Function UniqueProjectName(ByVal prefix As String) As String
+        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
     Private Shared Sub RemoveProject(ByVal name As String)
         Dim dir As String = Path.Combine(Path.Combine(Home, "Projects"), name)
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
@@ -166,7 +129,7 @@ Public Class ProjectJobsTests
 
     <Fact>
     Public Sub NewApplicationGeneratesTablesForeignKeyViewAndProjectFile()
-        Dim name As String = "Gen" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim name As String = UniqueProjectName("Gen")
         Dim f As frmMain = StartTile(1)
         BuildOrders(f.Project)
         Assert.True(Generate(f, name, 2))
@@ -176,9 +139,7 @@ Public Class ProjectJobsTests
                      Query(mdb, "SELECT name FROM sqlite_master WHERE name NOT LIKE '\_\_%' ESCAPE '\' AND name NOT LIKE 'sqlite%' ORDER BY name"))
         Assert.Equal({"OrdersClientsClientId|Orders|ClientId|Clients|Id"}, Query(mdb, "SELECT * FROM __JetForeignKeys"))
 
-        Dim loaded As New clsProject
-        loaded.ApplicationStartupPath = Home
-        Assert.True(loaded.Load(Path.Combine(Home, "Projects", name, name & ".qap")))
+        Dim loaded As clsProject = LoadProjectFile(Path.Combine(Home, "Projects", name, name & ".qap"))
         Assert.Equal(name, loaded.ProjectName)
         Assert.Equal(name & " title", loaded.ProjectDecription)
         Assert.Equal("Caramel", loaded._SkinId)
@@ -189,7 +150,7 @@ Public Class ProjectJobsTests
 
     <Fact>
     Public Sub CheckStopsGenerationAndListsItsErrors()
-        Dim name As String = "Err" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim name As String = UniqueProjectName("Err")
         Dim f As frmMain = StartTile(1)
         BuildOrders(f.Project)
         ' A table without list columns, and a relation no list uses, which profile 1 drops.
@@ -213,7 +174,7 @@ Public Class ProjectJobsTests
 
     <Fact>
     Public Sub ModelOfTheLibraryIsGeneratedAsANewProject()
-        Dim name As String = "Mod" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim name As String = UniqueProjectName("Mod")
         Dim f As frmMain = StartTile(1)
         ' The library as tile 2 opens it, on a copy of the shipped model that it has not listed
         ' yet, so it reads the model into a project of its own.
@@ -322,7 +283,7 @@ Public Class ProjectJobsTests
 
     <Fact>
     Public Sub SavedProjectOpensAgainAndAnEmptyNameIsRefused()
-        Dim name As String = "Sav" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim name As String = UniqueProjectName("Sav")
         Dim f As frmMain = StartTile(1)
         BuildOrders(f.Project)
         Dim boxes As List(Of String) = WithDialogs(Sub() Click(f, "SaveButton_Click"), Nothing)
@@ -334,9 +295,7 @@ Public Class ProjectJobsTests
         f.Project._FullFilename = qap
         f.Project.SaveTemporary()
 
-        Dim again As New clsProject
-        again.ApplicationStartupPath = Home
-        Assert.True(again.Load(qap))
+        Dim again As clsProject = LoadProjectFile(qap)
         Assert.Equal({"Clients", "Orders"}, again.Tables.Cast(Of clsTable)().Select(Function(t) t.TableName))
         Assert.Equal(4, again.GetTable("Orders").Fields.Count)
         Assert.Equal("Orders.Amount*2", again.GetTable("Orders").GetBoundField("Total").Expression)

@@ -77,9 +77,11 @@ Public Class QADataLayerTests
         qadl.DataTableFill(dt, "SELECT * FROM [Customers]")
         Assert.Equal("", qadl.ErrorMessage)
 
+        ' A row the database refuses keeps its message on the row, as the screens read it.
         dt.Rows.Add(dt.NewRow)
-        Assert.False(qadl.DataTableUpdate(dt, "SELECT * FROM [Missing]"))
-        Assert.NotEqual("", qadl.ErrorMessage)
+        qadl.DataTableUpdate(dt, "SELECT * FROM [Missing]")
+        Assert.True(dt.HasErrors)
+        Assert.NotEqual("", dt.GetErrors()(0).RowError)
     End Sub
 
     <Fact>
