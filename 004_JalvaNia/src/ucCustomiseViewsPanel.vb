@@ -16,10 +16,6 @@ Partial Public Class ucCustomiseViewsPanel
     End Sub
 
     ''' <summary>
-    ''' _project, FormPanel and ListPanel must be set before this is called, since all three are
-    ''' used without a check.
-    ''' </summary>
-    ''' <summary>
     ''' Search mode of the field selection: each field gets a filter type ("Champ" or "Liste");
     ''' image and hyperlink fields cannot be searched.
     ''' </summary>
@@ -31,6 +27,10 @@ Partial Public Class ucCustomiseViewsPanel
         prm2.NotAutFlags = "BILI"
     End Sub
 
+    ''' <summary>
+    ''' _project, FormPanel and ListPanel must be set before this is called, since all three are
+    ''' used without a check.
+    ''' </summary>
     Public Sub RefreshPanel(Optional ByVal force As Boolean = False)
 
         Dim tbl As clsTable
