@@ -10,39 +10,20 @@ Public Class frmMain
     Private _project As clsProject
     Private _containers As New List(Of ucxContainer)
     Private current As ucxContainer
+    ''' <summary>
+    ''' The .qap file that Load opens and the program's folder (its Projects, Models and skins):
+    ''' unless they are set before the window is shown, the command line's and the program's own.
+    ''' </summary>
+    Friend ProjectFile As String
+    Friend StartupFolder As String = Application.StartupPath
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim i As Integer = 0
-        Dim strModel As String = "modelno"
-        Dim strprjtofind As String = ""
-        Dim strprjtitle As String, strprjext As String
-
-        ' Only the first argument may be the model switch; the others are joined back with a space.
-        For Each arg In My.Application.CommandLineArgs
-            If i = 0 And (LCase(Trim(arg)) = "modelyes" Or LCase(Trim(arg)) = "modelno") Then
-                strModel = LCase(Trim(arg))
-            Else
-                strprjtofind = strprjtofind & " " & arg
-            End If
-            i = i + 1
-        Next
-        strprjtofind = LTrim(strprjtofind)
-
-        ' A bare NAME.qap is looked for in StartupPath\Models\NAME or StartupPath\Projects\NAME.
-        strprjtitle = QAGetFileName(strprjtofind, True)
-        strprjext = QAGetFileExtention(strprjtofind, False)
-        If strprjext = "" Then strprjext = "qap"
-        If LCase(strprjtofind) = LCase(strprjtitle) & "." & LCase(strprjext) Then
-            If strModel = "modelyes" Then
-                strprjtofind = Application.StartupPath & "\Models\" & strprjtitle & "\" & strprjtitle & "." & strprjext
-            Else
-                strprjtofind = Application.StartupPath & "\Projects\" & strprjtitle & "\" & strprjtitle & "." & strprjext
-            End If
-        End If
+        If ProjectFile Is Nothing Then ProjectFile = ProjectOnCommandLine()
+        Dim strprjtofind As String = ProjectFile
 
         _project = New clsProject
         _project.MainForm = Me
-        _project.ApplicationStartupPath = Application.StartupPath
+        _project.ApplicationStartupPath = StartupFolder
         _project.ApplicationLanguage = ApplicationLanguage
         _project.CreateSchemaRelations = True
         If Not _project.Load(strprjtofind) Then
@@ -55,7 +36,7 @@ Public Class frmMain
         ' The skin's images are read from skins\application skins\<Name>\images\.
         Dim dxskin As String = ""
         _project._Skin.Name = _project._SkinId
-        _project._Skin.Load(Application.StartupPath & "\skins\" & _project._SkinId & "\" & _project._SkinId & ".xml")
+        _project._Skin.Load(StartupFolder & "\skins\" & _project._SkinId & "\" & _project._SkinId & ".xml")
         If _project._Skin.GetStringElement("MainForm.DxSkin", dxskin) Then
             _project._DESkin = dxskin
             LookAndFeel.SkinName = dxskin
@@ -86,7 +67,7 @@ Public Class frmMain
         _project.CalcFormObjectSize()
 
         ' Every container exists from the start, because ConnectChild finds children by table name.
-        For i = 0 To _project.Tables.Count - 1
+        For i As Integer = 0 To _project.Tables.Count - 1
             Dim c As New ucxContainer(_project.Tables(i + 1))
             c._project = _project
             c._Parent = Me
@@ -99,6 +80,40 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' The .qap file the command line names: SolreBex.exe modelyes|modelno NAME.qap, or a path.
+    ''' </summary>
+    Private Function ProjectOnCommandLine() As String
+        Dim i As Integer = 0
+        Dim strModel As String = "modelno"
+        Dim strprjtofind As String = ""
+        Dim strprjtitle As String, strprjext As String
+
+        ' Only the first argument may be the model switch; the others are joined back with a space.
+        For Each arg In My.Application.CommandLineArgs
+            If i = 0 And (LCase(Trim(arg)) = "modelyes" Or LCase(Trim(arg)) = "modelno") Then
+                strModel = LCase(Trim(arg))
+            Else
+                strprjtofind = strprjtofind & " " & arg
+            End If
+            i = i + 1
+        Next
+        strprjtofind = LTrim(strprjtofind)
+
+        ' A bare NAME.qap is looked for in StartupPath\Models\NAME or StartupPath\Projects\NAME.
+        strprjtitle = QAGetFileName(strprjtofind, True)
+        strprjext = QAGetFileExtention(strprjtofind, False)
+        If strprjext = "" Then strprjext = "qap"
+        If LCase(strprjtofind) = LCase(strprjtitle) & "." & LCase(strprjext) Then
+            If strModel = "modelyes" Then
+                strprjtofind = Application.StartupPath & "\Models\" & strprjtitle & "\" & strprjtitle & "." & strprjext
+            Else
+                strprjtofind = Application.StartupPath & "\Projects\" & strprjtitle & "\" & strprjtitle & "." & strprjext
+            End If
+        End If
+        Return strprjtofind
+    End Function
+
+    ''' <summary>
     ''' idx is the 0-based table index. formforce shows the table's form instead of its list.
     ''' </summary>
     Public Sub MenuItemChange(ByVal idx As Integer, ByVal formforce As Boolean)
@@ -106,6 +121,8 @@ Public Class frmMain
         Menu1.SetActive(idx)
         current = _containers(idx)
         current.Activate(formforce, UcMain1.XtraScrollableControl1.Width)
+        ' Export writes a plain list's grid only; cards and galleries have none.
+        ExportButton.Enabled = current._uuclist.ucList1 IsNot Nothing
     End Sub
 
     Public Function GetContainerByTableName(ByVal name As String) As ucxContainer
@@ -178,6 +195,7 @@ Public Class frmMain
     Private Sub ReportsButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportsButton.Click
         frmReportMgr.MyProject = _project
         frmReportMgr.ShowDialog()
+        _project.Save()
     End Sub
 
     Private Sub ImportButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportButton.Click

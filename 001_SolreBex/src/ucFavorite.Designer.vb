@@ -130,7 +130,8 @@ Partial Class ucFavorite
         '
         'ImageList1
         '
-        Me.ImageList1.Images.AddStrip(CType(resources.GetObject("ImageList1.ImageStrip"), System.Drawing.Image))
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        FillBlankImages(Me.ImageList1, 3)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Magenta
         Me.ImageList1.Images.SetKeyName(0, "search1.bmp")
         Me.ImageList1.Images.SetKeyName(1, "form1.bmp")

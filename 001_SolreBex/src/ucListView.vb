@@ -189,7 +189,7 @@ Public Class ucListView
         Next
     End Sub
     Public Overrides Sub clear()
-        ucList1.clear()
+        If Not ucList1 Is Nothing Then ucList1.clear()
         ucSearch1.ClearData()
     End Sub
     Private Sub EditForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -55,7 +55,8 @@ Partial Class ucReportField
         '
         'ImageList1
         '
-        Me.ImageList1.Images.AddStrip(CType(resources.GetObject("ImageList1.ImageStrip"), System.Drawing.Image))
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        FillBlankImages(Me.ImageList1, 1)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Magenta
         Me.ImageList1.Images.SetKeyName(0, "field_16x16.png")
         '

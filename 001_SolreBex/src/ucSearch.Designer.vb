@@ -49,7 +49,8 @@ Partial Class ucSearch
         '
         'ImageList1
         '
-        Me.ImageList1.Images.AddStrip(CType(resources.GetObject("ImageList1.ImageStrip"), System.Drawing.Image))
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        FillBlankImages(Me.ImageList1, 3)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Magenta
         Me.ImageList1.Images.SetKeyName(0, "btnSearch.bmp")
         Me.ImageList1.Images.SetKeyName(1, "btnClear.bmp")

@@ -14,21 +14,11 @@ namespace TeldeVik
 	/// The table keeps the fields in ListFields at fixed positions: 1 image, 2 title, 3 subtitle,
 	/// 4 description (an empty FieldName when no field is chosen).
 	/// </summary>
-	public class ucCardViewDesigner : DevExpress.XtraEditors.XtraUserControl
+	public partial class ucCardViewDesigner : DevExpress.XtraEditors.XtraUserControl
 	{
-		public ucCardsViewBase CardsViewer;
-
 		protected clsTable _tbl;
 		private string _applicationLanguage = "en";
 		private bool _loading;
-
-		private Label lblTitle;
-		private Panel pnlSettings;
-		private Label lblDataSource;
-		private CheckBox chkImage, chkTitle, chkSubTitle, chkDescription, chkHeader;
-		private ComboBox cboImage, cboTitle, cboSubTitle, cboDescription;
-		private Label lblStyle, lblCardSize, lblImageSize;
-		private NumericUpDown numStyle, numCardWidth, numCardHeight, numImageWidth, numImageHeight;
 
 		public ucCardViewDesigner()
 		{
@@ -75,98 +65,6 @@ namespace TeldeVik
 		}
 		#endregion Properties
 
-		private void InitializeComponent()
-		{
-			lblTitle = new Label();
-			pnlSettings = new Panel();
-			CardsViewer = new ucCardsViewBase();
-			SuspendLayout();
-
-			lblTitle.Dock = DockStyle.Top;
-			lblTitle.Height = 30;
-			lblTitle.Font = new Font(Font.FontFamily, 12f, FontStyle.Bold);
-			lblTitle.TextAlign = ContentAlignment.MiddleLeft;
-			lblTitle.Name = "lblTitle";
-
-			pnlSettings.Dock = DockStyle.Left;
-			pnlSettings.Width = 260;
-			pnlSettings.AutoScroll = true;
-			pnlSettings.Name = "pnlSettings";
-
-			int y = 6;
-			lblDataSource = AddLabel("lblDataSource", y); y += 22;
-			chkImage = AddCheck("chkImage", y); cboImage = AddCombo("cboImage", y); y += 28;
-			chkTitle = AddCheck("chkTitle", y); cboTitle = AddCombo("cboTitle", y); y += 28;
-			chkSubTitle = AddCheck("chkSubTitle", y); cboSubTitle = AddCombo("cboSubTitle", y); y += 28;
-			chkDescription = AddCheck("chkDescription", y); cboDescription = AddCombo("cboDescription", y); y += 28;
-			chkHeader = AddCheck("chkHeader", y); y += 34;
-			lblStyle = AddLabel("lblStyle", y); numStyle = AddNumber("numStyle", 120, y, 1, 9); y += 30;
-			lblCardSize = AddLabel("lblCardSize", y); y += 22;
-			numCardWidth = AddNumber("numCardWidth", 10, y, 50, 1000); numCardHeight = AddNumber("numCardHeight", 120, y, 50, 1000); y += 30;
-			lblImageSize = AddLabel("lblImageSize", y); y += 22;
-			numImageWidth = AddNumber("numImageWidth", 10, y, 16, 1000); numImageHeight = AddNumber("numImageHeight", 120, y, 16, 1000);
-
-			CardsViewer.Dock = DockStyle.Fill;
-			CardsViewer.Name = "CardsViewer";
-			CardsViewer.CardsViewBGColor = Color.White;
-			CardsViewer.SkinName = "Black";
-			CardsViewer.ImageFieldName = "Image";
-			CardsViewer.TitleFieldName = "Title";
-			CardsViewer.SubTitleFieldName = "SubTitle";
-			CardsViewer.DescriptionFieldName = "Description";
-			CardsViewer.TitleFont = new Font(Font, FontStyle.Bold);
-
-			Controls.Add(CardsViewer);
-			Controls.Add(pnlSettings);
-			Controls.Add(lblTitle);
-			Name = "ucCardViewDesigner";
-			Size = new Size(728, 467);
-			ResumeLayout(false);
-		}
-
-		private Label AddLabel(string name, int y)
-		{
-			Label l = new Label();
-			l.Name = name;
-			l.AutoSize = true;
-			l.Location = new Point(8, y + 3);
-			pnlSettings.Controls.Add(l);
-			return l;
-		}
-		private CheckBox AddCheck(string name, int y)
-		{
-			CheckBox c = new CheckBox();
-			c.Name = name;
-			c.Location = new Point(8, y);
-			c.Size = new Size(100, 22);
-			c.CheckedChanged += new EventHandler(Settings_Changed);
-			pnlSettings.Controls.Add(c);
-			return c;
-		}
-		private ComboBox AddCombo(string name, int y)
-		{
-			ComboBox c = new ComboBox();
-			c.Name = name;
-			c.DropDownStyle = ComboBoxStyle.DropDownList;
-			c.Location = new Point(110, y);
-			c.Size = new Size(140, 21);
-			c.SelectedIndexChanged += new EventHandler(Settings_Changed);
-			pnlSettings.Controls.Add(c);
-			return c;
-		}
-		private NumericUpDown AddNumber(string name, int x, int y, int min, int max)
-		{
-			NumericUpDown n = new NumericUpDown();
-			n.Name = name;
-			n.Location = new Point(x, y);
-			n.Size = new Size(80, 21);
-			n.Minimum = min;
-			n.Maximum = max;
-			n.ValueChanged += new EventHandler(Settings_Changed);
-			pnlSettings.Controls.Add(n);
-			return n;
-		}
-
 		private void SetTexts()
 		{
 			lblDataSource.Text = DW_GetText("DataSource");
@@ -184,8 +82,8 @@ namespace TeldeVik
 
 		/// <summary>
 		/// Shows the card settings of tbl. A table that has fewer than four list fields gets
-		/// default choices (the first image field, then the first other fields in order), which are
-		/// written into the table at once.
+		/// default choices (the first image field, then the first other fields in order; Image
+		/// unticked when the table has no image field), which are written into the table at once.
 		/// </summary>
 		public void init(clsTable tbl)
 		{
@@ -237,7 +135,7 @@ namespace TeldeVik
 				combos[i].SelectedIndex = Math.Max(0, combos[i].Items.IndexOf(name ?? ""));
 			}
 
-			chkImage.Checked = _tbl.ViewImage;
+			chkImage.Checked = _tbl.ViewImage && !(defaults && cboImage.Items.Count == 1);
 			chkTitle.Checked = _tbl.ViewTitle;
 			chkSubTitle.Checked = _tbl.ViewSubTitle;
 			chkDescription.Checked = _tbl.ViewDescription;

@@ -6,12 +6,3 @@ Public Enum ProjectSubType
     Client = 6
     Server = 8
 End Enum
-
-''' <summary>
-''' The kinds of favourite, as clsFavorite.FavoriteType stores them.
-''' </summary>
-Public Enum FavoriteType
-    search = 0
-    form = 1
-    report = 2
-End Enum

@@ -246,7 +246,7 @@ Public Class clsDataset
         If v Is Nothing Then v = ""
         Select Case family
             Case "Number"
-                If Trim(v) = "" Then Return "Null"
+                If Trim(v) = "" OrElse Not IsNumeric(v) Then Return "Null"
                 Return Trim(v).Replace(",", ".")
             Case "Boolean"
                 If Trim(v) = "" Then Return "Null"

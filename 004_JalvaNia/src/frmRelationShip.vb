@@ -7,53 +7,9 @@ Imports MelraRex
 ''' _project (and DG, the relations grid of the caller) must be set before ShowDialog.
 ''' </summary>
 Public Class frmRelationShip
-    Inherits DevExpress.XtraEditors.XtraForm
 
     Public _project As clsProject
     Public DG As DataGridView
-
-    Friend WithEvents lblTable As New Label
-    Friend WithEvents lblColumn As New Label
-    Friend WithEvents lblLinkedTable As New Label
-    Friend WithEvents lblLinkedColumn As New Label
-    Friend WithEvents cbTable As New ComboBox
-    Friend WithEvents cbColumn As New ComboBox
-    Friend WithEvents cbLinkedTable As New ComboBox
-    Friend WithEvents cbLinkedColumn As New ComboBox
-    Friend WithEvents OkButton As New Button
-    Friend WithEvents CancelBtn As New Button
-
-    Public Sub New()
-        Me.SuspendLayout()
-        Dim y As Integer = 12
-        For Each pair As Control() In New Control()() {New Control() {lblTable, cbTable}, New Control() {lblColumn, cbColumn}, _
-                                                       New Control() {lblLinkedTable, cbLinkedTable}, New Control() {lblLinkedColumn, cbLinkedColumn}}
-            pair(0).Location = New Point(12, y + 3)
-            pair(0).Size = New Size(110, 18)
-            pair(1).Location = New Point(128, y)
-            pair(1).Size = New Size(220, 21)
-            CType(pair(1), ComboBox).DropDownStyle = ComboBoxStyle.DropDownList
-            Controls.Add(pair(0))
-            Controls.Add(pair(1))
-            y += 30
-        Next
-        OkButton.Location = New Point(192, y + 8)
-        OkButton.Size = New Size(75, 25)
-        CancelBtn.Location = New Point(273, y + 8)
-        CancelBtn.Size = New Size(75, 25)
-        CancelBtn.DialogResult = DialogResult.Cancel
-        Controls.Add(OkButton)
-        Controls.Add(CancelBtn)
-        AcceptButton = OkButton
-        CancelButton = CancelBtn
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(362, y + 45)
-        Me.ResumeLayout(False)
-    End Sub
 
     ''' <summary>
     ''' The default instance is shown again for each new relation, so the lists are filled each

@@ -6,43 +6,10 @@ Imports MelraRex
 ''' query returns them as A2, A3 and so on. _field, _prj and _table must be set before ShowDialog.
 ''' </summary>
 Public Class frmSelectLBColumns
-    Inherits DevExpress.XtraEditors.XtraForm
 
     Public _field As BoundField
     Public _prj As clsProject
     Public _table As clsTable
-
-    Friend WithEvents lblFields As New Label
-    Friend WithEvents clbFields As New CheckedListBox
-    Friend WithEvents OkButton As New Button
-    Friend WithEvents CancelBtn As New Button
-
-    Public Sub New()
-        Me.SuspendLayout()
-        lblFields.Location = New Point(12, 10)
-        lblFields.Size = New Size(260, 18)
-        clbFields.Location = New Point(12, 30)
-        clbFields.Size = New Size(260, 200)
-        clbFields.CheckOnClick = True
-        OkButton.Location = New Point(116, 240)
-        OkButton.Size = New Size(75, 25)
-        CancelBtn.Location = New Point(197, 240)
-        CancelBtn.Size = New Size(75, 25)
-        CancelBtn.DialogResult = DialogResult.Cancel
-        Controls.Add(lblFields)
-        Controls.Add(clbFields)
-        Controls.Add(OkButton)
-        Controls.Add(CancelBtn)
-        AcceptButton = OkButton
-        CancelButton = CancelBtn
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(284, 276)
-        Me.ResumeLayout(False)
-    End Sub
 
     ''' <summary>
     ''' The default instance is shown again for each field, so the list is filled each time the

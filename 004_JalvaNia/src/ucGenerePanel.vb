@@ -5,23 +5,9 @@ Imports MelraRex
 ''' found by the last generation (UcErrors1). _project and ViewErrorsButton are set by frmMain.
 ''' </summary>
 Public Class ucGenerePanel
-    Inherits DevExpress.XtraEditors.XtraUserControl
 
     Public _project As clsProject
     Public ViewErrorsButton As RibbonButton
-
-    Friend WithEvents UcConfig1 As New ucConfig
-    Friend WithEvents UcErrors1 As New ucErrors
-
-    Public Sub New()
-        Me.SuspendLayout()
-        UcConfig1.Dock = DockStyle.Fill
-        UcErrors1.Dock = DockStyle.Fill
-        UcErrors1.Visible = False
-        Controls.Add(UcErrors1)
-        Controls.Add(UcConfig1)
-        Me.ResumeLayout(False)
-    End Sub
 
     ''' <summary>
     ''' True shows the project properties; False refreshes the error list, which the caller makes

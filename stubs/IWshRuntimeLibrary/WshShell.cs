@@ -45,11 +45,6 @@ namespace IWshRuntimeLibrary
             _fullName = fullName;
         }
 
-        public string FullName
-        {
-            get { return _fullName; }
-        }
-
         public string TargetPath { get; set; }
         public int WindowStyle { get; set; }
         public string IconLocation { get; set; }

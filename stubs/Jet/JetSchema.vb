@@ -1,6 +1,7 @@
 ' Stands in for the Jet 4.0 database engine (MS Access .mdb files): the OLE DB schema rowsets
-' (Tables, Columns, Primary_Keys, Foreign_Keys, Indexes), read from the SQLite catalogue, from the
-' stand-in's __JetForeignKeys table, or from the sheets of an Excel workbook.
+' (Tables, Columns, Primary_Keys, Foreign_Keys), read from the SQLite catalogue (with the foreign
+' keys that tables declare), from the stand-in's __JetForeignKeys table, or from the sheets of an
+' Excel workbook.
 Imports System.Collections.Generic
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -31,25 +32,15 @@ Namespace Global.System.Data.OleDb
                         dt.Rows.Add(values)
                     Next
                 Next
-            ElseIf schema = OleDbSchemaGuid.Primary_Keys OrElse schema = OleDbSchemaGuid.Indexes Then
-                If schema = OleDbSchemaGuid.Primary_Keys Then
-                    dt = NewTable(schema, "TABLE_CATALOG TABLE_SCHEMA TABLE_NAME COLUMN_NAME ORDINAL:Int32 PK_NAME")
-                    names = {Nothing, Nothing, "TABLE_NAME"}
-                Else
-                    dt = NewTable(schema, "TABLE_CATALOG TABLE_SCHEMA TABLE_NAME INDEX_CATALOG INDEX_SCHEMA INDEX_NAME " & _
-                                  "PRIMARY_KEY:Boolean UNIQUE:Boolean ORDINAL_POSITION:Int64 COLUMN_NAME")
-                    names = {Nothing, Nothing, "INDEX_NAME", Nothing, "TABLE_NAME"}
-                End If
+            ElseIf schema = OleDbSchemaGuid.Primary_Keys Then
+                dt = NewTable(schema, "TABLE_CATALOG TABLE_SCHEMA TABLE_NAME COLUMN_NAME ORDINAL:Int32 PK_NAME")
+                names = {Nothing, Nothing, "TABLE_NAME"}
                 For Each t As KeyValuePair(Of String, String) In TableList(cn)
                     If t.Value <> "TABLE" Then Continue For
                     For Each c As Object() In ColumnList(cn, t.Key)
                         Dim pk As Integer = CInt(c(c.Length - 1))
                         If pk = 0 Then Continue For
-                        If schema = OleDbSchemaGuid.Primary_Keys Then
-                            dt.Rows.Add(Nothing, Nothing, t.Key, c(3), pk, "PrimaryKey")
-                        Else
-                            dt.Rows.Add(Nothing, Nothing, t.Key, Nothing, Nothing, "PrimaryKey", True, True, pk, c(3))
-                        End If
+                        dt.Rows.Add(Nothing, Nothing, t.Key, c(3), pk, "PrimaryKey")
                     Next
                 Next
             ElseIf schema = OleDbSchemaGuid.Foreign_Keys Then
@@ -59,6 +50,24 @@ Namespace Global.System.Data.OleDb
                 If cn.Sqlite IsNot Nothing AndAlso TableList(cn, True).ContainsKey(JetSql.ForeignKeyTable) Then
                     For Each r As Object() In Query(cn, "SELECT PK_TABLE_NAME, PK_COLUMN_NAME, FK_TABLE_NAME, FK_COLUMN_NAME, FK_NAME FROM " & JetSql.ForeignKeyTable)
                         dt.Rows.Add(Nothing, Nothing, r(0), r(1), Nothing, Nothing, r(2), r(3), 1, "NO ACTION", "NO ACTION", "PrimaryKey", r(4))
+                    Next
+                End If
+                ' Foreign keys that the file's own tables declare (REFERENCES), when not listed above.
+                If cn.Sqlite IsNot Nothing Then
+                    For Each t As KeyValuePair(Of String, String) In TableList(cn)
+                        If t.Value <> "TABLE" Then Continue For
+                        For Each r As Object() In Query(cn, "PRAGMA foreign_key_list(""" & t.Key.Replace("""", """""") & """)")
+                            ' id, seq, table, from, to (Null when the parent's primary key is meant), ...
+                            Dim pkColumn As Object = r(4)
+                            If IsDBNull(pkColumn) Then
+                                For Each c As Object() In ColumnList(cn, CStr(r(2)))
+                                    If CInt(c(c.Length - 1)) = 1 Then pkColumn = c(3)
+                                Next
+                            End If
+                            If dt.Select(String.Format("FK_TABLE_NAME = '{0}' AND FK_COLUMN_NAME = '{1}' AND PK_TABLE_NAME = '{2}'", _
+                                                       t.Key.Replace("'", "''"), CStr(r(3)).Replace("'", "''"), CStr(r(2)).Replace("'", "''"))).Length > 0 Then Continue For
+                            dt.Rows.Add(Nothing, Nothing, r(2), pkColumn, Nothing, Nothing, t.Key, r(3), CLng(r(1)) + 1, "NO ACTION", "NO ACTION", "PrimaryKey", CStr(r(2)) & t.Key)
+                        Next
                     Next
                 End If
             Else

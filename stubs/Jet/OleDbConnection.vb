@@ -126,27 +126,12 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
-        ''' The OLE DB schema rowsets Tables, Columns, Primary_Keys, Foreign_Keys and Indexes, with
+        ''' The OLE DB schema rowsets Tables, Columns, Primary_Keys and Foreign_Keys, with
         ''' their OLE DB column names and restrictions.
         ''' </summary>
         Public Function GetOleDbSchemaTable(ByVal schema As Guid, ByVal restrictions As Object()) As DataTable
             If _state <> ConnectionState.Open Then Throw New InvalidOperationException("The connection is not open.")
             Return JetSchema.Read(Me, schema, restrictions)
-        End Function
-
-        Public Overrides Function GetSchema(ByVal collectionName As String) As DataTable
-            Return GetSchema(collectionName, Nothing)
-        End Function
-
-        Public Overrides Function GetSchema(ByVal collectionName As String, ByVal restrictionValues As String()) As DataTable
-            Dim r As Object() = Nothing
-            If restrictionValues IsNot Nothing Then r = CType(restrictionValues.Clone(), Object())
-            Select Case LCase(collectionName)
-                Case "tables" : Return GetOleDbSchemaTable(OleDbSchemaGuid.Tables, r)
-                Case "columns" : Return GetOleDbSchemaTable(OleDbSchemaGuid.Columns, r)
-                Case "indexes" : Return GetOleDbSchemaTable(OleDbSchemaGuid.Indexes, r)
-            End Select
-            Throw New ArgumentException("The requested collection (" & collectionName & ") is not defined.")
         End Function
 
     End Class
@@ -156,7 +141,6 @@ Namespace Global.System.Data.OleDb
         Public Shared ReadOnly Columns As New Guid("c8b52214-5cf3-11ce-ade5-00aa0044773d")
         Public Shared ReadOnly Primary_Keys As New Guid("c8b522c5-5cf3-11ce-ade5-00aa0044773d")
         Public Shared ReadOnly Foreign_Keys As New Guid("c8b522c4-5cf3-11ce-ade5-00aa0044773d")
-        Public Shared ReadOnly Indexes As New Guid("c8b5221e-5cf3-11ce-ade5-00aa0044773d")
     End Class
 
     Friend NotInheritable Class OleDbException

@@ -62,7 +62,7 @@ Public Class ProjectTests
 
         Dim fav As New clsFavorite
         fav.Title = "Unpaid"
-        fav.FavoriteType = FavoriteType.search
+        fav.FavoriteType = 0
         fav.TableName = "Orders"
         prj.Favorites.Add(fav)
 
@@ -103,7 +103,7 @@ Public Class ProjectTests
 
             Dim lfav As clsFavorite = loaded.Favorites(1)
             Assert.Equal("Unpaid", lfav.Title)
-            Assert.Equal(CInt(FavoriteType.search), lfav.FavoriteType)
+            Assert.Equal(0, lfav.FavoriteType)
             Assert.Equal("Orders", lfav.TableName)
         Finally
             If IO.File.Exists(file) Then IO.File.Delete(file)

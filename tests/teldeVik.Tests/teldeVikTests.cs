@@ -2,8 +2,8 @@ using System;
 using System.Data;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
+using MelraRex;
 using TeldeVik;
 using Xunit;
 
@@ -93,27 +93,27 @@ namespace teldeVik.Tests
 		}
 	}
 
-	public class RulerColumnCollectionTests
+	public class CardViewDesignerTests
 	{
 		[Fact]
-		public void AddInsertRemove_KeepTheColumnsOrder()
+		public void Defaults_OnATableWithoutImageField_ShowNoEmptyListField()
 		{
-			ucPositionRuler ruler = new ucPositionRuler();
-			RulerColumnCollection cols = (RulerColumnCollection)Activator.CreateInstance(typeof(RulerColumnCollection),
-				BindingFlags.Instance | BindingFlags.NonPublic, null, new object[] { ruler }, null);
-			RulerColumn a = new RulerColumn(), b = new RulerColumn(), c = new RulerColumn(), d = new RulerColumn();
+			clsTable tbl = new clsProject().NewTable();
+			tbl.TableName = "Notes";
+			foreach (string name in new[] { "Subject", "Author", "Body" })
+			{
+				BoundField bf = new BoundField();
+				bf.DataField = name;
+				tbl.Fields.Add(bf);
+			}
 
-			cols.Add(a);
-			cols.Add(b);
-			cols.Add(c);
-			cols.Remove(b);
-			cols.Insert(1, d);
-			cols.Add(b);
-			cols.RemoveAt(0);
-
-			Assert.Equal(new[] { d, c, b }, cols.ToArray());
-			Assert.Same(ruler, cols.Owner);
-			Assert.Throws<ApplicationException>(() => cols.RemoveAll(x => true));
+			using (ucCardViewDesigner designer = new ucCardViewDesigner())
+			{
+				designer.init(tbl);
+				// The image slot stays empty and unticked; title, subtitle and description are filled.
+				Assert.False(tbl.ViewImage);
+				Assert.Equal(new[] { "", "Subject", "Author", "Body" }, tbl.ListFields.Cast<clsField>().Select(f => f.FieldName));
+			}
 		}
 	}
 }

@@ -140,18 +140,6 @@ namespace teldeVik.Properties {
             }
         }
         
-        internal static string General_en{
-            get {
-                return ResourceManager.GetString("General_en", _resCulture);
-            }
-        }
-        
-        internal static string General_fr{
-            get {
-                return ResourceManager.GetString("General_fr", _resCulture);
-            }
-        }
-        
         internal static string Height_en{
             get {
                 return ResourceManager.GetString("Height_en", _resCulture);

@@ -65,24 +65,6 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Unable to access the table [.
-        '''</summary>
-        Friend ReadOnly Property AccessTableError_en() As String
-            Get
-                Return ResourceManager.GetString("AccessTableError_en", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
-        '''  Looks up a localized string similar to Impossible d&apos;accéder à la table [.
-        '''</summary>
-        Friend ReadOnly Property AccessTableError_fr() As String
-            Get
-                Return ResourceManager.GetString("AccessTableError_fr", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
         '''  Looks up a localized string similar to Activate.
         '''</summary>
         Friend ReadOnly Property Activate_en() As String
@@ -923,24 +905,6 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Import error.
-        '''</summary>
-        Friend ReadOnly Property ImportError_en() As String
-            Get
-                Return ResourceManager.GetString("ImportError_en", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
-        '''  Looks up a localized string similar to Erreur d&apos;importation.
-        '''</summary>
-        Friend ReadOnly Property ImportError_fr() As String
-            Get
-                Return ResourceManager.GetString("ImportError_fr", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
         '''  Looks up a localized string similar to Importing data from the source table.
         '''</summary>
         Friend ReadOnly Property ImportDataTable_en() As String
@@ -1681,24 +1645,6 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Source column .
-        '''</summary>
-        Friend ReadOnly Property SrcColumns_en() As String
-            Get
-                Return ResourceManager.GetString("SrcColumns_en", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
-        '''  Looks up a localized string similar to Colonne source .
-        '''</summary>
-        Friend ReadOnly Property SrcColumns_fr() As String
-            Get
-                Return ResourceManager.GetString("SrcColumns_fr", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
         '''  Looks up a localized string similar to Error in source field.
         '''</summary>
         Friend ReadOnly Property SrcFieldError_en() As String
@@ -1785,24 +1731,6 @@ Namespace My.Resources
         Friend ReadOnly Property Table_fr() As String
             Get
                 Return ResourceManager.GetString("Table_fr", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
-        '''  Looks up a localized string similar to Unable to insert rows into the table [.
-        '''</summary>
-        Friend ReadOnly Property TableInsertError_en() As String
-            Get
-                Return ResourceManager.GetString("TableInsertError_en", resourceCulture)
-            End Get
-        End Property
-        
-        '''<summary>
-        '''  Looks up a localized string similar to Impossible d&apos;insérer des lignes dans la table [.
-        '''</summary>
-        Friend ReadOnly Property TableInsertError_fr() As String
-            Get
-                Return ResourceManager.GetString("TableInsertError_fr", resourceCulture)
             End Get
         End Property
         
