@@ -28,21 +28,6 @@ Public Class ProjectJobsTests
         Return f
     End Function
 
-    Private Shared Function AddField(ByVal tbl As clsTable, ByVal fld As BoundField, ByVal name As String, ByVal typ As String) As BoundField
-        fld.DataField = name
-        fld.HeaderText = name
-        fld.DataType = typ
-        tbl.Fields.Add(fld)
-        Return fld
-    End Function
-
-    Private Shared Function NewField(ByVal tbl As String, ByVal fld As String) As clsField
-        Dim f As New clsField
-        f.TableName = tbl
-        f.FieldName = fld
-        Return f
-    End Function
-
     ''' <summary>
     ''' Clients, and Orders with a list of clients over a relation and a computed total, each with
     ''' its list columns.
@@ -198,8 +183,10 @@ Public Class ProjectJobsTests
         prj.CreateSchemaRelations = True
         prj.ForceNew()
         Assert.True(Generate(f, name, 1))
-        Assert.True(File.Exists(Path.Combine(Home, "Projects", name, "Data", name & ".mdb")))
-        Assert.True(File.Exists(Path.Combine(Home, "Projects", name, name & ".qap")))
+        ' The model's company list keeps its relation in the database and the project file.
+        Assert.Equal({"ContactsCompaniesCompanyId|Contacts|CompanyId|Companies|Id"},
+                     Query(Path.Combine(Home, "Projects", name, "Data", name & ".mdb"), "SELECT * FROM __JetForeignKeys"))
+        Assert.NotNull(LoadProjectFile(Path.Combine(Home, "Projects", name, name & ".qap")).GetRelation("Contacts", "CompanyId"))
         Assert.False(Directory.Exists(Path.Combine(Home, "Models", name)))
         f.Dispose()
         RemoveProject(name)
@@ -212,10 +199,8 @@ Public Class ProjectJobsTests
             cn.Open()
             Using cmd As SqliteCommand = cn.CreateCommand()
                 cmd.CommandText = "CREATE TABLE Suppliers (Id INTEGER PRIMARY KEY AUTOINCREMENT, Name TEXT(100), Active BIT);" &
-                    "CREATE TABLE Products (Id INTEGER PRIMARY KEY AUTOINCREMENT, Name TEXT(100), Price DOUBLE, Added DATETIME, InStock BIT, SupplierId INTEGER);" &
-                    "CREATE TABLE Categories (Id INTEGER PRIMARY KEY AUTOINCREMENT, Title TEXT(50));" &
-                    "CREATE TABLE __JetForeignKeys (FK_NAME TEXT, FK_TABLE_NAME TEXT, FK_COLUMN_NAME TEXT, PK_TABLE_NAME TEXT, PK_COLUMN_NAME TEXT);" &
-                    "INSERT INTO __JetForeignKeys VALUES ('ProductsSuppliers', 'Products', 'SupplierId', 'Suppliers', 'Id');"
+                    "CREATE TABLE Products (Id INTEGER PRIMARY KEY AUTOINCREMENT, Name TEXT(100), Price DOUBLE, Added DATETIME, InStock BIT, SupplierId INTEGER REFERENCES Suppliers (Id));" &
+                    "CREATE TABLE Categories (Id INTEGER PRIMARY KEY AUTOINCREMENT, Title TEXT(50));"
                 cmd.ExecuteNonQuery()
             End Using
         End Using

@@ -6,7 +6,7 @@ Imports JalvaNia
 ''' <summary>
 ''' What the designer's tests share: the main window as the program starts it, calls of the
 ''' handlers its buttons are wired to, the answering of the dialogs that open on the way from a
-''' timer, and the loading of a saved project.
+''' timer, the fields of a table and the loading of a saved project.
 ''' </summary>
 Friend Module TestSupport
 
@@ -82,6 +82,21 @@ Friend Module TestSupport
             t.Dispose()
         End Try
         Return boxes
+    End Function
+
+    Friend Function AddField(ByVal tbl As clsTable, ByVal fld As BoundField, ByVal name As String, ByVal typ As String) As BoundField
+        fld.DataField = name
+        fld.HeaderText = name
+        fld.DataType = typ
+        tbl.Fields.Add(fld)
+        Return fld
+    End Function
+
+    Friend Function NewField(ByVal tbl As String, ByVal fld As String) As clsField
+        Dim f As New clsField
+        f.TableName = tbl
+        f.FieldName = fld
+        Return f
     End Function
 
     ''' <summary>

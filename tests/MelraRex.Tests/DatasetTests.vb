@@ -1,19 +1,9 @@
-Imports System.IO
 Imports MelraRex
 
 ''' <summary>
 ''' The schema copy and the SELECT builder (clsDataset) on a shop of cities, customers and orders.
 ''' </summary>
 Public Class DatasetTests
-
-    Private Shared Function AddField(ByVal tbl As clsTable, ByVal name As String, ByVal typ As String) As BoundField
-        Dim fld As New BoundField
-        fld.DataField = name
-        fld.HeaderText = name
-        fld.DataType = typ
-        tbl.Fields.Add(fld)
-        Return fld
-    End Function
 
     ''' <summary>
     ''' Orders.CustomerId refers to Customers.Id, Customers.CityId to Cities.Id.
@@ -23,15 +13,15 @@ Public Class DatasetTests
         prj.ds._parent = prj
         Dim cities As clsTable = prj.NewTable()
         cities.TableName = "Cities"
-        AddField(cities, "CityName", "String")
+        AddField(cities, New BoundField, "CityName", "String")
         Dim customers As clsTable = prj.NewTable()
         customers.TableName = "Customers"
-        AddField(customers, "Name", "String")
-        AddField(customers, "CityId", "Numeric")
+        AddField(customers, New BoundField, "Name", "String")
+        AddField(customers, New BoundField, "CityId", "Numeric")
         Dim orders As clsTable = prj.NewTable()
         orders.TableName = "Orders"
-        AddField(orders, "Amount", "Decimal")
-        AddField(orders, "CustomerId", "Numeric")
+        AddField(orders, New BoundField, "Amount", "Decimal")
+        AddField(orders, New BoundField, "CustomerId", "Numeric")
         prj.CreateRelation("Customers", "CityId", "Cities", "Id")
         prj.CreateRelation("Orders", "CustomerId", "Customers", "Id")
         Return prj
@@ -43,36 +33,12 @@ Public Class DatasetTests
     ''' </summary>
     Private Shared Function NewShopDatabase() As clsProject
         Dim prj As clsProject = NewShop()
-        Dim file As String = Path.Combine(Path.GetTempPath(), "ds_" & Guid.NewGuid().ToString("N") & ".mdb")
-        IO.File.WriteAllBytes(file, New Byte() {})
-        prj.ds.qadl.ProviderName = "System.Data.OleDb"
-        prj.ds.qadl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & file
-        prj.Database.ProviderName = prj.ds.qadl.ProviderName
-        prj.Database.ConnectionString = prj.ds.qadl.ConnectionString
-        Dim cn As Data.Common.DbConnection = prj.ds.qadl.CreateConnection()
-        cn.Open()
-        For Each t As clsTable In prj.Tables
-            prj.ds.qadl.CreateCommand(cn, t.GetSQLCreateTable()).ExecuteNonQuery()
-        Next
-        For Each r As clsRelation In prj.Relations
-            prj.ds.qadl.CreateCommand(cn, r.GetSQLCreateFKConstraints()).ExecuteNonQuery()
-        Next
-        cn.Close()
+        CreateDatabase(prj)
         AddRows(prj, "Cities", New Object() {1, "Paris"}, New Object() {2, "Lyon"})
         AddRows(prj, "Customers", New Object() {1, "Alice", 1}, New Object() {2, "Bob", 2})
         AddRows(prj, "Orders", New Object() {1, 10D, 1}, New Object() {2, 20D, 1}, New Object() {3, 30D, 2})
         Return prj
     End Function
-
-    Private Shared Sub AddRows(ByVal prj As clsProject, ByVal table As String, ByVal ParamArray rows As Object()())
-        Dim dt As New DataTable
-        Dim sql As String = "SELECT * FROM [" & table & "]"
-        prj.ds.qadl.DataTableFill(dt, sql)
-        For Each r As Object() In rows
-            dt.Rows.Add(r)
-        Next
-        Assert.True(prj.ds.qadl.DataTableUpdate(dt, sql), prj.ds.qadl.ErrorMessage)
-    End Sub
 
     Private Shared Function Field(ByVal prj As clsProject, ByVal tbl As String, ByVal fld As String, ByVal asname As String, ByVal typ As String) As clsField
         Return common.CCreateField(prj.ds, tbl, fld, asname, typ)
@@ -157,6 +123,17 @@ Public Class DatasetTests
         Dim dt As DataTable = Fill(prj, prj.ds.SQLText())
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal(20D, CDec(dt.Rows(0)("Amount")))
+
+        ' A number filter holding text compares with Null instead of joining the statement.
+        prj.ds.AddQueryElement("selectfield", Field(prj, "Orders", "Amount", "Amount", "FIELD"))
+        Dim typed As clsField = Field(prj, "Orders", "Amount", "", ">")
+        typed.Agregat = "0 OR 1=1"
+        typed.Selected = True
+        prj.ds.AddQueryElement("wherefield", typed)
+        prj.ds.TableName = "Orders"
+        Dim sql As String = prj.ds.SQLText()
+        Assert.DoesNotContain("1=1", sql)
+        Assert.Equal(0, Fill(prj, sql).Rows.Count)
     End Sub
 
     <Fact>

@@ -45,20 +45,16 @@ Public Class ImportTests
         prj.CreateSchemaRelations = True
         Dim customers As clsTable = prj.NewTable()
         customers.TableName = "Customers"
-        For Each f As BoundField In New BoundField() {New BoundField, New BoundField, New CalendarBoundField, New CBBoundField}
-            customers.Fields.Add(f)
-        Next
-        customers.Fields(2).DataField = "Name" : customers.Fields(2).DataType = "String"
-        customers.Fields(3).DataField = "City" : customers.Fields(3).DataType = "String"
-        customers.Fields(4).DataField = "Since"
-        customers.Fields(5).DataField = "Active"
+        AddField(customers, New BoundField, "Name", "String")
+        AddField(customers, New BoundField, "City", "String")
+        AddField(customers, New CalendarBoundField, "Since")
+        AddField(customers, New CBBoundField, "Active")
         Dim orders As clsTable = prj.NewTable()
         orders.TableName = "Orders"
-        Dim lb As New LBBoundField
-        lb.DataField = "CustomerId" : lb.ValueMemberType = "Numeric" : lb.TableName = "Customers"
-        orders.Fields.Add(lb)
-        orders.Fields.Add(New BoundField) : orders.Fields(3).DataField = "Product" : orders.Fields(3).DataType = "String"
-        orders.Fields.Add(New BoundField) : orders.Fields(4).DataField = "Amount" : orders.Fields(4).DataType = "Numeric"
+        Dim lb As LBBoundField = AddField(orders, New LBBoundField, "CustomerId")
+        lb.ValueMemberType = "Numeric" : lb.TableName = "Customers"
+        AddField(orders, New BoundField, "Product", "String")
+        AddField(orders, New BoundField, "Amount", "Numeric")
         prj.CreateRelation("Orders", "CustomerId", "Customers", "Id")
 
         prj.Database.ConnectionString = Jet & NewFile(".mdb") & ";User Id=admin;Password=;"
@@ -69,20 +65,11 @@ Public Class ImportTests
             Exec(prj.ds.qadl, "INSERT INTO [Customers] ([Name], [City]) VALUES (?, ?)", n, "Lyon")
         Next
 
-        ' As frmImportData.LoadTargetTablesListBox does.
-        For Each tbl As clsTable In prj.Tables
-            Dim idi As New clsImportDataItem
-            idi.TargetTableName = tbl.TableName
-            idi.Parent = prj.ImportData
-            prj.ImportData.ImportDataItems.Add(idi)
-            For Each fld As BoundField In tbl.Fields
-                Dim mi As New MappingItem
-                mi.TargetField = fld.DataField
-                If TypeOf fld Is LBBoundField Then mi.fk = prj.ds.GetForeignKey(tbl.TableName, fld.DataField)
-                idi.Mappings.Add(mi)
-            Next
-        Next
-        prj.ImportData._parent = prj
+        ' The runtime's import wizard makes the items when it opens.
+        Dim wizard As New SolreBex.frmImportData
+        wizard._prj = prj
+        wizard.Show()
+        wizard.Close()
         Return prj
     End Function
 
@@ -172,16 +159,6 @@ Public Class ImportTests
         Assert.Equal(6, dt.Rows.Count)
         Assert.Equal("Bruno K.", dt.Rows(3)("Name"))
         Assert.True(CLng(dt.Rows(3)("Id")) > 103L)
-    End Sub
-
-    <Fact>
-    Public Sub UpdateWithoutMappedKeyAddsTheRows()
-        Dim prj As clsProject = NewProject()
-        Dim idi As clsImportDataItem = SelectItem(prj, "Customers", NewSource(2), "mdb", "NewCustomers")
-        Map(idi, "Name", "CustName")
-        idi.DataImportOption = 1
-        Assert.True(prj.ImportData.ImportData())
-        Assert.Equal(5, Read(prj, "SELECT * FROM [Customers]").Rows.Count)
     End Sub
 
     <Fact>

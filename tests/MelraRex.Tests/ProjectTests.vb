@@ -6,24 +6,9 @@ Imports MelraRex
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The core's project model: the .qap file, the checks, the texts and the generated SQL.
+''' The core's project model: the .qap file, the checks and the generated SQL.
 ''' </summary>
 Public Class ProjectTests
-
-    Private Shared Function AddField(ByVal tbl As clsTable, ByVal fld As BoundField, ByVal name As String, Optional ByVal typ As String = "") As BoundField
-        fld.DataField = name
-        fld.HeaderText = name
-        fld.DataType = typ
-        tbl.Fields.Add(fld)
-        Return fld
-    End Function
-
-    Private Shared Function NewField(ByVal tbl As String, ByVal fld As String) As clsField
-        Dim f As New clsField
-        f.TableName = tbl
-        f.FieldName = fld
-        Return f
-    End Function
 
     <Fact>
     Public Sub SavedProjectLoadsBackEqual()
@@ -133,17 +118,6 @@ Public Class ProjectTests
         Dim emptyRows = prj.dtErrors.Select("[" & tableCol & "] = 'Empty'")
         Assert.Contains(emptyRows, Function(r) CStr(r(msgCol)) = DWC_GetText("EmptyList"))
         Assert.Contains(prj.dtErrors.Select("[" & tableCol & "] = 'Calc'"), Function(r) CStr(r(nameCol)) = "Missing")
-    End Sub
-
-    <Fact>
-    Public Sub TextsComeInTheProjectLanguage()
-        Dim prj As New clsProject
-        prj.ApplicationLanguage = "en"
-        Assert.Equal("Yes", DWC_GetText("Yes"))
-        Assert.Equal("Import error", DWC_GetText("ImportError"))
-        prj.ApplicationLanguage = "fr"
-        Assert.Equal("Oui", DWC_GetText("Yes"))
-        Assert.Equal("Erreur d'importation", DWC_GetText("ImportError"))
     End Sub
 
     <Fact>

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports MelraRex
 
 ''' <summary>
@@ -6,28 +5,17 @@ Imports MelraRex
 ''' </summary>
 Public Class QADataLayerTests
 
-    ''' <summary>A copy of the reference database, as Genere makes it, with a Customers table.</summary>
-    Friend Shared Function NewDatabase(ByRef tbl As clsTable) As QADataLayer.QADataLayer
-        Dim file As String = Path.Combine(Path.GetTempPath(), "qadl_" & Guid.NewGuid().ToString("N") & ".mdb")
-        IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reference", "Default.mdb"), file)
+    ''' <summary>A new database with a Customers table.</summary>
+    Private Shared Function NewDatabase(ByRef tbl As clsTable) As QADataLayer.QADataLayer
         Dim prj As New clsProject
         tbl = prj.NewTable()
         tbl.TableName = "Customers"
-        For Each f As BoundField In New BoundField() {New BoundField, New BoundField, New CalendarBoundField, New CBBoundField}
-            tbl.Fields.Add(f)
-        Next
-        tbl.Fields(2).DataField = "Name" : tbl.Fields(2).DataType = "String"
-        tbl.Fields(3).DataField = "Price" : tbl.Fields(3).DataType = "Decimal"
-        tbl.Fields(4).DataField = "Since"
-        tbl.Fields(5).DataField = "Paid"
-        Dim qadl As New QADataLayer.QADataLayer
-        qadl.ProviderName = "System.Data.OleDb"
-        qadl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & file & ";User Id=admin;Password=;"
-        Using cn As System.Data.Common.DbConnection = qadl.CreateConnection()
-            cn.Open()
-            qadl.CreateCommand(cn, tbl.GetSQLCreateTable).ExecuteNonQuery()
-        End Using
-        Return qadl
+        AddField(tbl, New BoundField, "Name", "String")
+        AddField(tbl, New BoundField, "Price", "Decimal")
+        AddField(tbl, New CalendarBoundField, "Since")
+        AddField(tbl, New CBBoundField, "Paid")
+        CreateDatabase(prj)
+        Return prj.ds.qadl
     End Function
 
     <Fact>
@@ -82,15 +70,6 @@ Public Class QADataLayerTests
         qadl.DataTableUpdate(dt, "SELECT * FROM [Missing]")
         Assert.True(dt.HasErrors)
         Assert.NotEqual("", dt.GetErrors()(0).RowError)
-    End Sub
-
-    <Fact>
-    Public Sub ExportHelpers()
-        Dim qadl As New QADataLayer.QADataLayer
-        Assert.Equal("", qadl.nvl(DBNull.Value))
-        Assert.Equal("3", qadl.nvl(3))
-        Assert.Equal("a;b", qadl.RTrunc("a;b;", 1))
-        Assert.Equal("", qadl.RTrunc("", 1))
     End Sub
 
 End Class

@@ -8,15 +8,6 @@ Imports MelraRex
 ''' </summary>
 Public Class ReportTests
 
-    Private Shared Function AddField(ByVal tbl As clsTable, ByVal name As String, ByVal typ As String, Optional ByVal fld As BoundField = Nothing) As BoundField
-        If fld Is Nothing Then fld = New BoundField
-        fld.DataField = name
-        fld.HeaderText = name
-        fld.DataType = typ
-        tbl.Fields.Add(fld)
-        Return fld
-    End Function
-
     ''' <summary>
     ''' Customers (Name, City) and Orders (CustomerId, Product, Amount, OrderDate) in a new
     ''' database; orderCount orders P01, P02, ... of amount 10 each, alternating between the two
@@ -29,43 +20,22 @@ Public Class ReportTests
         prj.olicense = New LicenseManager
         Dim customers As clsTable = prj.NewTable()
         customers.TableName = "Customers"
-        AddField(customers, "Name", "String")
-        AddField(customers, "City", "String")
+        AddField(customers, New BoundField, "Name", "String")
+        AddField(customers, New BoundField, "City", "String")
         Dim orders As clsTable = prj.NewTable()
         orders.TableName = "Orders"
-        AddField(orders, "CustomerId", "Numeric")
-        AddField(orders, "Product", "String")
-        AddField(orders, "Amount", "Numeric")
-        AddField(orders, "OrderDate", "DateTime", New CalendarBoundField)
+        AddField(orders, New BoundField, "CustomerId", "Numeric")
+        AddField(orders, New BoundField, "Product", "String")
+        AddField(orders, New BoundField, "Amount", "Numeric")
+        AddField(orders, New CalendarBoundField, "OrderDate", "DateTime")
         prj.CreateRelation("Orders", "CustomerId", "Customers", "Id")
-
-        Dim file As String = Path.Combine(Path.GetTempPath(), "rpt_" & Guid.NewGuid().ToString("N") & ".mdb")
-        IO.File.WriteAllBytes(file, New Byte() {})
-        prj.ds.qadl.ProviderName = "System.Data.OleDb"
-        prj.ds.qadl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & file
-        prj.Database.ProviderName = prj.ds.qadl.ProviderName
-        prj.Database.ConnectionString = prj.ds.qadl.ConnectionString
-        Dim cn As Data.Common.DbConnection = prj.ds.qadl.CreateConnection()
-        cn.Open()
-        For Each t As clsTable In prj.Tables
-            prj.ds.qadl.CreateCommand(cn, t.GetSQLCreateTable()).ExecuteNonQuery()
-        Next
-        For Each r As clsRelation In prj.Relations
-            prj.ds.qadl.CreateCommand(cn, r.GetSQLCreateFKConstraints()).ExecuteNonQuery()
-        Next
-        cn.Close()
-
-        Dim dt As New DataTable
-        prj.ds.qadl.DataTableFill(dt, "SELECT * FROM [Customers]")
-        dt.Rows.Add(1, "Alice", "Lyon")
-        dt.Rows.Add(2, "Bruno", "Basel")
-        Assert.True(prj.ds.qadl.DataTableUpdate(dt, "SELECT * FROM [Customers]"), prj.ds.qadl.ErrorMessage)
-        dt = New DataTable
-        prj.ds.qadl.DataTableFill(dt, "SELECT * FROM [Orders]")
+        CreateDatabase(prj)
+        AddRows(prj, "Customers", New Object() {1, "Alice", "Lyon"}, New Object() {2, "Bruno", "Basel"})
+        Dim rows(orderCount - 1)() As Object
         For i As Integer = 1 To orderCount
-            dt.Rows.Add(i, 1 + (i - 1) Mod 2, "P" & i.ToString("00"), 10, New Date(2024, 3, i))
+            rows(i - 1) = New Object() {i, 1 + (i - 1) Mod 2, "P" & i.ToString("00"), 10, New Date(2024, 3, i)}
         Next
-        Assert.True(prj.ds.qadl.DataTableUpdate(dt, "SELECT * FROM [Orders]"), prj.ds.qadl.ErrorMessage)
+        AddRows(prj, "Orders", rows)
         Return prj
     End Function
 

@@ -10,104 +10,13 @@ Imports SolreBex
 Public Class ListAndSearchTests
 
     ''' <summary>
-    ''' Generates Projects\Shop\Shop.qap under a new folder: Customers (text, list, date, yes/no,
-    ''' decimal, link and image fields), Orders (a lookup on Customers) and extra tables, with rows.
-    ''' Returns the folder.
+    ''' Runs body on the list of Customers, the Shop project's first table, as the main window
+    ''' shows it first; prepare, where given, changes the project before it is generated.
     ''' </summary>
-    Private Shared Function MakeProject(ByVal extraTables As Integer) As String
-        Dim dir As String = NewProjectFolder("lists_")
-        Dim prj As clsProject = NewProjectFromScratch(dir, "Shop")
-
-        Dim c As clsTable = AddTable(prj, "Customers", "Customers", "Customer")
-        AddField(c, New BoundField, "Name", "String")
-        AddField(c, New BoundField, "City", "String")
-        AddField(c, New CalendarBoundField, "Since", "Date")
-        AddField(c, New CBBoundField, "Vip", "Bool")
-        AddField(c, New BoundField, "Balance", "Decimal")
-        CType(AddField(c, New LinkBoundField, "Site", "String"), LinkBoundField).DisplayMember = "Site"
-        AddField(c, New ImageBoundField, "Photo", "Binary")
-        Dim o As clsTable = AddTable(prj, "Orders", "Orders", "Order")
-        Dim cid As LBBoundField = AddField(o, New LBBoundField, "CustomerId", "Numeric")
-        cid.ValueMemberType = "Numeric"
-        AddField(o, New BoundField, "Product", "String")
-        For i As Integer = 1 To extraTables
-            Dim x As clsTable = AddTable(prj, "Extra" & i, "Extra " & i, "Extra " & i)
-            AddField(x, New BoundField, "Label", "String")
-        Next
-        LinkOrdersToCustomers(prj, cid)
-        LoadListFields(prj)
-        AddSearch(c, "Customers", "Name", "Champ")
-        AddSearch(c, "Customers", "City", "Liste")
-        AddSearch(c, "Customers", "Since", "Champ")
-        AddSearch(c, "Customers", "Vip", "Champ")
-        AddSearch(c, "Customers", "Balance", "Champ")
-        AddSearch(o, "OrdersCustomersCustomerId", "Name", "Liste")
-
-        GenerateProject(prj, dir, "Shop")
-
-        Dim q As New QADataLayer.QADataLayer
-        q.ProviderName = prj.Database.ProviderName
-        q.ConnectionString = prj.ds.qadl.ConnectionString
-        Dim cnn As Data.Common.DbConnection = q.CreateConnection()
-        cnn.Open()
-        Dim png As Byte()
-        Using bmp As New Drawing.Bitmap(12, 8), ms As New MemoryStream
-            bmp.Save(ms, Drawing.Imaging.ImageFormat.Png)
-            png = ms.ToArray()
-        End Using
-        Dim rows()() As Object = {
-            New Object() {"Alice Martin", "Lyon", New Date(2019, 3, 14), True, 120.5D, "http://example.org/alice", png},
-            New Object() {"Bruno Keller", "Basel", New Date(2021, 7, 1), False, 0D, "http://example.org/bruno", png},
-            New Object() {"Chloe Dubois", "Lyon", New Date(2022, 11, 20), True, 75.25D, "http://example.org/chloe", png},
-            New Object() {"David Rossi", "Milan", New Date(2018, 1, 5), False, 300D, "http://example.org/david", png}}
-        For Each r As Object() In rows
-            ExecuteWithValues(q.CreateCommand(cnn, "INSERT INTO [Customers] ([Name], [City], [Since], [Vip], [Balance], [Site], [Photo]) VALUES (?, ?, ?, ?, ?, ?, ?)"), r)
-        Next
-        ExecuteWithValues(q.CreateCommand(cnn, "INSERT INTO [Orders] ([CustomerId], [Product]) VALUES (?, ?)"), 2, "Lamp")
-        cnn.Close()
-        Return dir
-    End Function
-
-    ''' <summary>
-    ''' Runs body on the Shop project with extraTables extra tables, loaded as frmMain loads it, with
-    ''' a main window and a shown host; prepare, where given, changes the loaded project first. The
-    ''' host is closed and the project removed afterwards.
-    ''' </summary>
-    Private Shared Sub WithShopWindow(ByVal extraTables As Integer, ByVal prepare As Action(Of clsProject),
-                                      ByVal body As Action(Of String, clsProject, frmMain, Form))
-        Dim dir As String = MakeProject(extraTables)
-        Dim prj As clsProject = LoadProject(dir, "Shop")
-        If prepare IsNot Nothing Then prepare(prj)
-        Dim main As New frmMain
-        Dim host As Form = NewHost()
-        Try
-            body(dir, prj, main, host)
-        Finally
-            host.Close()
-            RemoveProjectFolder(dir, prj)
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Runs body on the list of Customers: the container of the Shop project's first table, shown
-    ''' across the host.
-    ''' </summary>
-    Private Shared Sub WithCustomersList(ByVal body As Action(Of String, clsProject, frmMain, Form, ucxContainer),
+    Private Shared Sub WithCustomersList(ByVal body As Action(Of frmMain, ucxContainer),
                                          Optional ByVal prepare As Action(Of clsProject) = Nothing)
-        WithShopWindow(0, prepare,
-                       Sub(dir, prj, main, host)
-                           Dim c As ucxContainer = MakeContainer(prj, main, host, 0)
-                           c.Activate(False, host.ClientSize.Width)
-                           body(dir, prj, main, host, c)
-                       End Sub)
+        WithShop(0, prepare, Sub(main) body(main, main.GetContainerByTableName("Customers")))
     End Sub
-
-    ''' <summary>
-    ''' The text of the main window's status bar that tells the table and its number of rows.
-    ''' </summary>
-    Private Shared Function StatusText(ByVal main As frmMain) As String
-        Return main.StatusStrip1.Items.Item(1).Text
-    End Function
 
     Private Shared Function Names(ByVal dt As DataTable) As String
         Dim l As New List(Of String)
@@ -130,37 +39,10 @@ Public Class ListAndSearchTests
         Return Nothing
     End Function
 
-    ''' <summary>
-    ''' The texts of a window: its title, its controls and the message of a message box.
-    ''' </summary>
-    Private Shared Function AllText(ByVal f As Control) As String
-        Dim s As String = f.Text
-        Dim msg As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", NonPublicInstance)
-        If msg IsNot Nothing Then s &= " " & CStr(msg.GetValue(f))
-        For Each ctl As Control In f.Controls
-            s &= " " & AllText(ctl)
-        Next
-        Return s
-    End Function
-
-    ''' <summary>
-    ''' Runs action while a message box that may open is read and closed; returns its texts, or
-    ''' Nothing where none opened.
-    ''' </summary>
-    Private Shared Function TextOfDialogDuring(ByVal action As Action) As String
-        Dim text As String = Nothing
-        WithFirstDialog(Sub(f)
-                            text = AllText(f)
-                            f.Close()
-                        End Sub,
-                        action)
-        Return text
-    End Function
-
     <Fact>
     Public Sub ContainerListsTheTableRowsWithTheCountInTheStatusBar()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
+            Sub(main, c)
                 Assert.Equal(4, c._dt.Rows.Count)
                 Assert.Equal("Customers (4 " & SolreBex.common.DW_GetText("Lines"), StatusText(main))
                 ' The grid shows the list fields after the check box and the command column.
@@ -173,10 +55,8 @@ Public Class ListAndSearchTests
                 Assert.IsAssignableFrom(Of Drawing.Image)(grid.Rows(0).Cells(1).Value)
 
                 ' A lookup list field is read through the relation.
-                Dim o As ucxContainer = MakeContainer(prj, main, host, 1)
-                c.Deactivate()
-                o.Activate(False, host.ClientSize.Width)
-                Assert.Equal("Bruno Keller", o._dt.Rows(0)("OrdersCustomersCustomerIdName"))
+                main.MenuItemChange(1, False)
+                Assert.Equal("Bruno Keller", main.GetContainerByTableName("Orders")._dt.Rows(0)("OrdersCustomersCustomerIdName"))
                 Assert.Equal("Orders (1 " & SolreBex.common.DW_GetText("Line"), StatusText(main))
             End Sub)
     End Sub
@@ -184,7 +64,7 @@ Public Class ListAndSearchTests
     <Fact>
     Public Sub SearchPanelFiltersByEachFieldKindThenClearAndShowAll()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
+            Sub(main, c)
                 c._uuclist.BindingNavigatorMin.PerformClick()
                 Dim s As ucSearch = c._uuclist.ucSearch1
                 Dim search As DevExpress.XtraEditors.SimpleButton = FindControl(Of DevExpress.XtraEditors.SimpleButton)(s, "search")
@@ -241,7 +121,7 @@ Public Class ListAndSearchTests
     <Fact>
     Public Sub SelectAllTicksEveryFilterAndANonNumberStopsTheSearch()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
+            Sub(main, c)
                 c._uuclist.BindingNavigatorMin.PerformClick()
                 Dim s As ucSearch = c._uuclist.ucSearch1
                 ' As a click does (Mono raises CheckStateChanged from CheckState, not from Checked).
@@ -255,8 +135,13 @@ Public Class ListAndSearchTests
                     CStr(balance.CheckBox1.Checked)}))
 
                 ' A ticked list with nothing chosen is refused first; then a text in a number field.
-                Dim text As String = TextOfDialogDuring(Sub() Assert.False(s.SaveSearchFields()))
-                Assert.Contains(SolreBex.common.DW_GetText("Warning"), text)
+                Dim text As String = Nothing
+                WithFirstDialog(Sub(f)
+                                    text = f.Text
+                                    f.Close()
+                                End Sub,
+                                Sub() Assert.False(s.SaveSearchFields()))
+                Assert.Equal(SolreBex.common.DW_GetText("Warning"), text)
                 FindControl(Of ucListField)(s, "ucFieldCustomers.City").CheckBox1.Checked = False
                 balance.TextBox1.Text = "ten"
                 WithFirstDialog(Sub(f) f.Close(), Sub() Assert.False(s.SaveSearchFields()))
@@ -267,7 +152,7 @@ Public Class ListAndSearchTests
     <Fact>
     Public Sub ViewZoneOpensTheRecordFormAndTheNavigatorMoves()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
+            Sub(main, c)
                 ' A click in the View zone of row 2 (x below 20 in the command column).
                 Dim grid As DataGridView = c._uuclist.ucList1.DataGridView1
                 c._uuclist.ucList1.Action = "View"
@@ -298,16 +183,16 @@ Public Class ListAndSearchTests
     <Fact>
     Public Sub ExportWritesTheListAsCsvTxtAndDat()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
+            Sub(main, c)
                 For Each ext As String In New String() {"csv", "txt", "dat"}
-                    Dim target As String = Path.Combine(dir, "list." & ext)
+                    Dim target As String = Path.Combine(Home, "Projects", "Shop", "list." & ext)
                     WithFirstDialog(Sub(f)
                                         FileNameBox(f).Text = target
                                         For Each b As Control In f.Controls
                                             If TypeOf b Is Button AndAlso b.Text.Replace("&", "") = "Save" Then CType(b, Button).PerformClick()
                                         Next
                                     End Sub,
-                                    Sub() c.Export())
+                                    Sub() main.ExportButton.PerformClick())
                     Dim lines() As String = File.ReadAllLines(target)
                     Select Case ext
                         Case "csv"
@@ -327,21 +212,30 @@ Public Class ListAndSearchTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The address of the link is a script of the test's own, which leaves a file beside it when
+    ''' it is opened.
+    ''' </summary>
     <Fact>
-    Public Sub LinkCellHandsItsAddressOn()
+    Public Sub LinkCellOpensItsAddress()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
-                Dim grid As DataGridView = c._uuclist.ucList1.DataGridView1
-                ' Without a handler for the address the warning names it; with one the browser opens.
-                Dim text As String = TextOfDialogDuring(Sub() ClickCellContent(grid, 7, 2))
-                If text IsNot Nothing Then Assert.Contains("http://example.org/chloe", text)
+            Sub(main, c)
+                Dim script As String = Path.Combine(Home, "Projects", "Shop", "site.sh")
+                File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch ""$0.opened""" & vbLf)
+                Process.Start(New ProcessStartInfo("chmod", "+x """ & script & """") With {.UseShellExecute = False}).WaitForExit()
+                c._dt.Rows(2)("Site") = script
+                WithFirstDialog(Sub(f) f.Close(), Sub() ClickCellContent(c._uuclist.ucList1.DataGridView1, 7, 2))
+                Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(script & ".opened"), 5000))
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The main window offers Export on a plain list only.
+    ''' </summary>
     <Fact>
-    Public Sub GalleryListsCardsAndZoomShowsTheSelectedImage()
+    Public Sub GalleryListsCardsZoomShowsTheSelectedImageAndExportIsOffered()
         WithCustomersList(
-            Sub(dir, prj, main, host, c)
+            Sub(main, c)
                 Assert.Null(c._uuclist.ucList1)
                 Dim g As teldeVik.ucGallery = c._uuclist.ucGallery1
                 Assert.Equal(4, g.Dt.Rows.Count)
@@ -357,6 +251,10 @@ Public Class ListAndSearchTests
                                 Sub() c._uuclist.BindingNavigatorZoom.PerformClick())
                 Assert.NotNull(shown)
                 Assert.Equal(New Drawing.Size(12, 8), shown.Size)
+
+                Assert.False(main.ExportButton.Enabled)
+                main.MenuItemChange(1, False)
+                Assert.True(main.ExportButton.Enabled)
             End Sub,
             Sub(prj)
                 ' The table becomes an image gallery as the designer's gallery designer sets it.
@@ -370,16 +268,9 @@ Public Class ListAndSearchTests
 
     <Fact>
     Public Sub MenuTabsScrollAPageWhenTheyDoNotFitAndMarkTheChosenTable()
-        WithShopWindow(14, Nothing,
-            Sub(dir, prj, main, host)
-                ' The menu as frmMain.Load builds it.
-                Dim m As clsMenu = PrepareMenu(main, prj)
-                host.Controls.Add(m)
-                m.Dock = DockStyle.None
-                m.Width = 500
-                m.Load()
-
-                ' 16 tables, 6 tabs fit: 0 to 5 show, then a page on, then back.
+        WithShop(20, Nothing,
+            Sub(main)
+                Dim m As clsMenu = main.Menu1
                 Dim shown As Func(Of String) = Function()
                                                    Dim l As New List(Of String)
                                                    For Each b As dwButton In m._MenuItems
@@ -387,25 +278,20 @@ Public Class ListAndSearchTests
                                                    Next
                                                    Return String.Join(",", l.ToArray())
                                                End Function
-                Assert.Equal("0,1,2,3,4,5", shown())
+                ' 22 tables, 14 tabs fit: 0 to 13 show, then the last page, then back.
+                Dim page As Func(Of Integer, String) = Function(first) String.Join(",", Linq.Enumerable.Range(first, 14))
+                Assert.Equal(page(0), shown())
                 m.Right_click(-2)
-                Assert.Equal("6,7,8,9,10,11", shown())
+                Assert.Equal(page(8), shown())
                 m.Right_click(-2)
-                Assert.Equal("10,11,12,13,14,15", shown())
-                m.Right_click(-2)
-                Assert.Equal("10,11,12,13,14,15", shown())
+                Assert.Equal(page(8), shown())
                 m.Left_click(-1)
-                Assert.Equal("4,5,6,7,8,9", shown())
-                m.Left_click(-1)
-                Assert.Equal("0,1,2,3,4,5", shown())
+                Assert.Equal(page(0), shown())
 
-                ' A tab click shows that table's list in place of the current one, through frmMain's
-                ' handler, on containers made as frmMain.Load makes them.
-                Dim all As List(Of ucxContainer) = MakeContainers(prj, main, host, 2)
-                main.MenuItemChange(0, False)
+                ' A tab click shows that table's list in place of the current one.
                 m.Item_click(1)
-                Assert.False(all(0).Visible)
-                Assert.True(all(1).Visible)
+                Assert.False(main.GetContainerByTableName("Customers").Visible)
+                Assert.True(main.GetContainerByTableName("Orders").Visible)
                 Assert.Equal("Orders (1 " & SolreBex.common.DW_GetText("Line"), StatusText(main))
                 Assert.Equal("Orders", m.CurrentMenuItem.lbl.Text)
                 Assert.True(m.CurrentMenuItem.IsSelected)

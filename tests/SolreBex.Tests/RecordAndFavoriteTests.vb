@@ -23,11 +23,10 @@ Public Class RecordAndFavoriteTests
     ''' <summary>
     ''' Generates Projects\Desk\Desk.qap under a new folder: Customers (text, yes/no, date) and
     ''' Orders (a lookup on Customers, text, number, decimal and a computed Total = Amount * Price),
-    ''' with three customers and three orders, two of them Alice's. Returns the folder.
+    ''' with three customers and three orders, two of them Alice's.
     ''' </summary>
-    Private Shared Function MakeProject() As String
-        Dim dir As String = NewProjectFolder("records_")
-        Dim prj As clsProject = NewProjectFromScratch(dir, "Desk")
+    Private Shared Sub MakeProject()
+        Dim prj As clsProject = NewProjectFromScratch("Desk")
 
         Dim c As clsTable = AddTable(prj, "Customers", "Customers", "Customer")
         AddOptionalField(c, New BoundField, "Name", "String")
@@ -53,28 +52,27 @@ Public Class RecordAndFavoriteTests
         LoadListFields(prj)
         AddSearch(c, "Customers", "City", "Champ")
 
-        GenerateProject(prj, dir, "Desk")
+        GenerateProject(prj)
 
-        Exec(dir, "INSERT INTO [Customers] ([Name], [City], [Active], [Birth]) VALUES (?, ?, ?, ?)", "Alice Martin", "Lyon", True, New Date(1980, 5, 1))
-        Exec(dir, "INSERT INTO [Customers] ([Name], [City], [Active], [Birth]) VALUES (?, ?, ?, ?)", "Bruno Keller", "Basel", False, New Date(1975, 2, 3))
-        Exec(dir, "INSERT INTO [Customers] ([Name], [City], [Active], [Birth]) VALUES (?, ?, ?, ?)", "Chloe Dubois", "Lyon", True, New Date(1990, 9, 9))
-        Exec(dir, "INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 1, "Desk", 2, 125.5D)
-        Exec(dir, "INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 1, "Chair", 80, 1D)
-        Exec(dir, "INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 2, "Lamp", 3, 10D)
-        Return dir
-    End Function
+        Exec("INSERT INTO [Customers] ([Name], [City], [Active], [Birth]) VALUES (?, ?, ?, ?)", "Alice Martin", "Lyon", True, New Date(1980, 5, 1))
+        Exec("INSERT INTO [Customers] ([Name], [City], [Active], [Birth]) VALUES (?, ?, ?, ?)", "Bruno Keller", "Basel", False, New Date(1975, 2, 3))
+        Exec("INSERT INTO [Customers] ([Name], [City], [Active], [Birth]) VALUES (?, ?, ?, ?)", "Chloe Dubois", "Lyon", True, New Date(1990, 9, 9))
+        Exec("INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 1, "Desk", 2, 125.5D)
+        Exec("INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 1, "Chair", 80, 1D)
+        Exec("INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 2, "Lamp", 3, 10D)
+    End Sub
 
-    Private Shared Function Connect(ByVal dir As String) As Data.Common.DbConnection
+    Private Shared Function Connect() As Data.Common.DbConnection
         Dim q As New QADataLayer.QADataLayer
         q.ProviderName = "System.Data.OleDb"
-        q.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & dir & "\Projects\Desk\Data\Desk.mdb;User Id=admin;Password=;"
+        q.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Home & "\Projects\Desk\Data\Desk.mdb;User Id=admin;Password=;"
         Dim cnn As Data.Common.DbConnection = q.CreateConnection()
         cnn.Open()
         Return cnn
     End Function
 
-    Private Shared Sub Exec(ByVal dir As String, ByVal sql As String, ByVal ParamArray vals() As Object)
-        Using cnn As Data.Common.DbConnection = Connect(dir)
+    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray vals() As Object)
+        Using cnn As Data.Common.DbConnection = Connect()
             Dim cmd As Data.Common.DbCommand = cnn.CreateCommand()
             cmd.CommandText = sql
             ExecuteWithValues(cmd, vals)
@@ -84,9 +82,9 @@ Public Class RecordAndFavoriteTests
     ''' <summary>
     ''' The first column of every row of a query, joined with commas.
     ''' </summary>
-    Private Shared Function Query(ByVal dir As String, ByVal sql As String) As String
+    Private Shared Function Query(ByVal sql As String) As String
         Dim l As New List(Of String)
-        Using cnn As Data.Common.DbConnection = Connect(dir)
+        Using cnn As Data.Common.DbConnection = Connect()
             Dim cmd As Data.Common.DbCommand = cnn.CreateCommand()
             cmd.CommandText = sql
             Using r As Data.Common.DbDataReader = cmd.ExecuteReader()
@@ -101,51 +99,23 @@ Public Class RecordAndFavoriteTests
     ''' <summary>
     ''' The ids of the orders in the database, in order, joined with commas.
     ''' </summary>
-    Private Shared Function OrderIds(ByVal dir As String) As String
-        Return Query(dir, "SELECT [Id] FROM [Orders] ORDER BY [Id]")
+    Private Shared Function OrderIds() As String
+        Return Query("SELECT [Id] FROM [Orders] ORDER BY [Id]")
     End Function
 
     ''' <summary>
-    ''' The project as its .qap holds it now.
+    ''' Runs body on the main window shown on the Desk project and on its project; prepare, where
+    ''' given, runs on the generated database first. The window is closed and the project removed
+    ''' afterwards.
     ''' </summary>
-    Private Shared Function LoadSavedProject(ByVal dir As String) As clsProject
-        Dim saved As New clsProject
-        saved.ApplicationStartupPath = dir
-        Assert.True(saved.Load(QapPath(dir, "Desk")), saved._messag)
-        Return saved
-    End Function
-
-    ''' <summary>
-    ''' The program's main window (its default instance, which the containers call) set up as its
-    ''' Load does, with one container per table in a shown host. It is not shown itself, since its
-    ''' Load reads the command line.
-    ''' </summary>
-    Private Shared Function MakeMain(ByVal prj As clsProject, ByVal host As Form) As frmMain
-        Dim main As frmMain = Global.SolreBex.My.MyProject.Forms.frmMain
-        Dim m As clsMenu = PrepareMenu(main, prj)
-        m.Load()
-        main.UcMain1.UcFavorite1._prj = prj
-        main.UcMain1.UcFavorite1.init()
-        MakeContainers(prj, main, host, prj.Tables.Count)
-        Return main
-    End Function
-
-    ''' <summary>
-    ''' Runs body on the Desk project, loaded as frmMain loads it, with a shown host; prepare, where
-    ''' given, works on the generated folder first. The host is closed, the main window dropped and
-    ''' the project removed afterwards.
-    ''' </summary>
-    Private Shared Sub WithDeskProject(ByVal body As Action(Of String, clsProject, Form), Optional ByVal prepare As Action(Of String) = Nothing)
-        Dim dir As String = MakeProject()
-        If prepare IsNot Nothing Then prepare(dir)
-        Dim prj As clsProject = LoadProject(dir, "Desk")
-        Dim host As Form = NewHost()
+    Private Shared Sub WithDeskProject(ByVal body As Action(Of frmMain, clsProject), Optional ByVal prepare As Action = Nothing)
+        MakeProject()
+        If prepare IsNot Nothing Then prepare()
+        Dim main As frmMain = ShowMain("Desk")
         Try
-            body(dir, prj, host)
+            body(main, ProjectOf(main))
         Finally
-            host.Close()
-            Global.SolreBex.My.MyProject.Forms.frmMain = Nothing
-            RemoveProjectFolder(dir, prj)
+            CloseMain(main, "Desk")
         End Try
     End Sub
 
@@ -181,18 +151,10 @@ Public Class RecordAndFavoriteTests
         d.OkBtn.PerformClick()
     End Sub
 
-    ''' <summary>
-    ''' A click on a picture button.
-    ''' </summary>
-    Private Shared Sub Press(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", NonPublicInstance).Invoke(c, New Object() {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub SavingAnEditedRecordWritesItAndReReadsTheComputedColumn()
         WithDeskProject(
-            Sub(dir, prj, host)
-                Dim main As frmMain = MakeMain(prj, host)
+            Sub(main, prj)
                 main.MenuItemChange(1, False)
                 Dim o As ucxContainer = main.GetContainerByTableName("Orders")
                 ' The Edit zone of the Chair row.
@@ -203,7 +165,7 @@ Public Class RecordAndFavoriteTests
                 Click(fv, "BindingNavigatorCmdSave")
 
                 Assert.Equal("view", fv.CurrentMode)
-                Assert.Equal("10", Query(dir, "SELECT [Price] FROM [Orders] WHERE [Id] = 2"))
+                Assert.Equal("10", Query("SELECT [Price] FROM [Orders] WHERE [Id] = 2"))
                 ' Total comes back from the table's view, and the row is not left modified.
                 Assert.Equal(800D, CDec(o._dt.Rows(1)("Total")))
                 Assert.Equal(DataRowState.Unchanged, o._dt.Rows(1).RowState)
@@ -213,9 +175,8 @@ Public Class RecordAndFavoriteTests
     <Fact>
     Public Sub AddDuplicateAndCancelInsertRowsAndTheTrialLimitRefusesPastTenRows()
         WithDeskProject(
-            Sub(dir, prj, host)
+            Sub(main, prj)
                 Assert.True(prj.olicense.LicenseIsTrial)
-                Dim main As frmMain = MakeMain(prj, host)
                 main.MenuItemChange(0, False)
                 Dim c As ucxContainer = main.GetContainerByTableName("Customers")
                 ' The list's Add button opens an empty record.
@@ -225,15 +186,15 @@ Public Class RecordAndFavoriteTests
                 prj.Tables(1).GetBoundField("Name").Control.Text = "Dora Lang"
                 prj.Tables(1).GetBoundField("City").Control.Text = "Bern"
                 Click(fv, "BindingNavigatorCmdSave")
-                Assert.Equal("Bern", Query(dir, "SELECT [City] FROM [Customers] WHERE [Name] = 'Dora Lang'"))
+                Assert.Equal("Bern", Query("SELECT [City] FROM [Customers] WHERE [Name] = 'Dora Lang'"))
 
                 ' Duplicate copies the record into a new one that is saved apart.
                 Click(fv, "BindingNavigatorCmdCopy")
                 Assert.Equal("insert", fv.CurrentMode)
                 prj.Tables(1).GetBoundField("Name").Control.Text = "Dora Lang 2"
                 Click(fv, "BindingNavigatorCmdSave")
-                Assert.Equal("Bern", Query(dir, "SELECT [City] FROM [Customers] WHERE [Name] = 'Dora Lang 2'"))
-                Assert.Equal("5", Query(dir, "SELECT count(*) FROM [Customers]"))
+                Assert.Equal("Bern", Query("SELECT [City] FROM [Customers] WHERE [Name] = 'Dora Lang 2'"))
+                Assert.Equal("5", Query("SELECT count(*) FROM [Customers]"))
 
                 ' Cancel drops the record the form Add began.
                 Dim rows As Integer = c._dt.Rows.Count
@@ -242,11 +203,11 @@ Public Class RecordAndFavoriteTests
                 Click(fv, "BindingNavigatorCmdCancel")
                 Assert.Equal(rows, c._dt.Rows.Count)
                 Assert.Equal("view", fv.CurrentMode)
-                Assert.Equal("5", Query(dir, "SELECT count(*) FROM [Customers]"))
+                Assert.Equal("5", Query("SELECT count(*) FROM [Customers]"))
 
                 ' With more than 10 rows a trial licence refuses the insert and the duplicate.
                 For i As Integer = 1 To 6
-                    Exec(dir, "INSERT INTO [Customers] ([Name]) VALUES (?)", "Extra " & i)
+                    Exec("INSERT INTO [Customers] ([Name]) VALUES (?)", "Extra " & i)
                 Next
                 c.rowsCount = -1
                 c.ViewAll()
@@ -264,15 +225,14 @@ Public Class RecordAndFavoriteTests
                 Assert.Equal(SolreBex.common.DW_GetText("Warning") & SolreBex.common.DW_GetText("Warning"), text)
                 Assert.Equal(rows, c._dt.Rows.Count)
                 Assert.Equal("view", fv.CurrentMode)
-                Assert.Equal("11", Query(dir, "SELECT count(*) FROM [Customers]"))
+                Assert.Equal("11", Query("SELECT count(*) FROM [Customers]"))
             End Sub)
     End Sub
 
     <Fact>
     Public Sub DeletesFromTheFormAGridRowAndTheTickedRowsRemoveExactlyThose()
         WithDeskProject(
-            Sub(dir, prj, host)
-                Dim main As frmMain = MakeMain(prj, host)
+            Sub(main, prj)
                 main.MenuItemChange(1, False)
                 Dim o As ucxContainer = main.GetContainerByTableName("Orders")
                 Dim grid As DataGridView = o._uuclist.ucList1.DataGridView1
@@ -280,27 +240,27 @@ Public Class RecordAndFavoriteTests
                 ' Answering No keeps the row; Yes deletes the one in the form.
                 o.ViewForm("View", 0)
                 WithEveryDialog(Sub(f) Answer(f, DialogResult.No), Sub() Click(o._ucFormView, "BindingNavigatorCmdDelete"))
-                Assert.Equal("1,2,3,4,5,6", OrderIds(dir))
+                Assert.Equal("1,2,3,4,5,6", OrderIds())
                 WithEveryDialog(Sub(f) Answer(f, DialogResult.Yes), Sub() Click(o._ucFormView, "BindingNavigatorCmdDelete"))
-                Assert.Equal("2,3,4,5,6", OrderIds(dir))
+                Assert.Equal("2,3,4,5,6", OrderIds())
                 Assert.Equal(5, o._dt.Rows.Count)
 
                 ' The Delete zone of the grid's second row (Lamp).
                 Click(o._ucFormView, "BindingNavigatorCmdList")
                 o._uuclist.ucList1.Action = "Delete"
                 WithEveryDialog(Sub(f) Answer(f, DialogResult.Yes), Sub() ClickCellContent(grid, 1, 1))
-                Assert.Equal("2,4,5,6", OrderIds(dir))
+                Assert.Equal("2,4,5,6", OrderIds())
 
                 ' The ticked rows go, the others stay.
                 grid.Rows(1).Cells(0).Value = 1
                 grid.Rows(3).Cells(0).Value = 1
                 WithEveryDialog(Sub(f) Answer(f, DialogResult.Yes), Sub() o._uuclist.BindingNavigatorDelete.PerformClick())
-                Assert.Equal("2,5", OrderIds(dir))
+                Assert.Equal("2,5", OrderIds())
                 Assert.Equal(2, o._dt.Rows.Count)
             End Sub,
-            Sub(dir)
+            Sub()
                 For i As Integer = 1 To 3
-                    Exec(dir, "INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 3, "Pen " & i, 1, 1D)
+                    Exec("INSERT INTO [Orders] ([CustomerId], [Product], [Amount], [Price]) VALUES (?, ?, ?, ?)", 3, "Pen " & i, 1, 1D)
                 Next
             End Sub)
     End Sub
@@ -308,8 +268,7 @@ Public Class RecordAndFavoriteTests
     <Fact>
     Public Sub ChildTabListsTheParentsRowsAnInsertCopiesTheLinkAndFullShowsTheChild()
         WithDeskProject(
-            Sub(dir, prj, host)
-                Dim main As frmMain = MakeMain(prj, host)
+            Sub(main, prj)
                 main.MenuItemChange(0, False)
                 Dim c As ucxContainer = main.GetContainerByTableName("Customers")
                 Dim o As ucxContainer = main.GetContainerByTableName("Orders")
@@ -318,7 +277,7 @@ Public Class RecordAndFavoriteTests
                 ' Alice's form hosts the Orders tab with her two orders only.
                 Assert.Same(o, c._controler)
                 Assert.Equal("child", o._mode)
-                Assert.Equal("Desk,Chair", Query(dir, "SELECT [Product] FROM [Orders] WHERE [CustomerId] = 1 ORDER BY [Id]"))
+                Assert.Equal("Desk,Chair", Query("SELECT [Product] FROM [Orders] WHERE [CustomerId] = 1 ORDER BY [Id]"))
                 Assert.Equal(2, o._dt.Rows.Count)
                 ' The next parent record filters the child again.
                 Click(c._ucFormView, "BindingNavigatorMoveNextItem")
@@ -334,7 +293,7 @@ Public Class RecordAndFavoriteTests
                 Assert.Equal(2, CInt(row("CustomerId")))
                 prj.Tables(2).GetBoundField("Product").Control.Text = "Rug"
                 Click(o._ucFormView, "BindingNavigatorCmdSave")
-                Assert.Equal("2", Query(dir, "SELECT [CustomerId] FROM [Orders] WHERE [Product] = 'Rug'"))
+                Assert.Equal("2", Query("SELECT [CustomerId] FROM [Orders] WHERE [Product] = 'Rug'"))
 
                 ' Full shows the child's form as the master of its own page.
                 Click(o._ucFormView, "BindingNavigatorCmdFull")
@@ -350,8 +309,7 @@ Public Class RecordAndFavoriteTests
     <Fact>
     Public Sub SearchAndRecordFavouritesAreKeptInTheQapOpenWithTheirParametersRenameAndDelete()
         WithDeskProject(
-            Sub(dir, prj, host)
-                Dim main As frmMain = MakeMain(prj, host)
+            Sub(main, prj)
                 main.MenuItemChange(0, False)
                 Dim c As ucxContainer = main.GetContainerByTableName("Customers")
                 ' The search panel, opened.
@@ -368,7 +326,7 @@ Public Class RecordAndFavoriteTests
                 WithEveryDialog(Sub(f) NameFavorite(f, "Chloe"), Sub() Click(c._ucFormView, "BindingNavigatorCmdFavorite"))
 
                 ' Both are in the .qap.
-                Dim saved As clsProject = LoadSavedProject(dir)
+                Dim saved As clsProject = LoadSavedProject("Desk")
                 Assert.Equal(2, saved.Favorites.Count)
                 Dim fs As clsFavorite = saved.Favorites(1)
                 Dim ff As clsFavorite = saved.Favorites(2)
@@ -380,39 +338,39 @@ Public Class RecordAndFavoriteTests
                 ' The panel lists each type apart.
                 Dim fav As ucFavorite = main.UcMain1.UcFavorite1
                 Dim lb As DevExpress.XtraEditors.ImageListBoxControl = FindControl(Of DevExpress.XtraEditors.ImageListBoxControl)(fav, "ListBoxControl1")
-                Press(fav.SearchBtn)
+                Raise(fav.SearchBtn, "OnClick")
                 Assert.Equal(1, lb.Items.Count)
-                Press(fav.ReportBtn)
+                Raise(fav.ReportBtn, "OnClick")
                 Assert.Equal(0, lb.Items.Count)
-                Press(fav.FormBtn)
+                Raise(fav.FormBtn, "OnClick")
                 Assert.Equal(1, lb.Items.Count)
 
                 ' Opening the record favourite shows that record's form alone.
                 main.MenuItemChange(1, False)
                 lb.SelectedIndex = 0
-                Press(fav.GoBtn)
+                Raise(fav.GoBtn, "OnClick")
                 Assert.True(c.Visible)
                 Assert.True(c._ucFormView.Visible)
                 Assert.Equal(1, c._dt.Rows.Count)
                 Assert.Equal("Chloe Dubois", c._dt.Rows(0)("Name"))
                 ' Opening the search favourite lists its rows.
-                Press(fav.SearchBtn)
+                Raise(fav.SearchBtn, "OnClick")
                 lb.SelectedIndex = 0
-                Press(fav.GoBtn)
+                Raise(fav.GoBtn, "OnClick")
                 Assert.True(c._uuclist.Visible)
                 Assert.Equal(1, c._dt.Rows.Count)
                 Assert.Equal("Bruno Keller", c._dt.Rows(0)("Name"))
 
                 ' Rename, then delete, each saved in the .qap.
                 lb.SelectedIndex = 0
-                WithEveryDialog(Sub(f) NameFavorite(f, "Basel"), Sub() Press(fav.EditBtn))
+                WithEveryDialog(Sub(f) NameFavorite(f, "Basel"), Sub() Raise(fav.EditBtn, "OnClick"))
                 Assert.Equal("Basel", lb.Items(0).ToString)
-                saved = LoadSavedProject(dir)
+                saved = LoadSavedProject("Desk")
                 Assert.Equal("Basel", CType(saved.Favorites(1), clsFavorite).Title)
                 lb.SelectedIndex = 0
-                Press(fav.DeleteBtn)
+                Raise(fav.DeleteBtn, "OnClick")
                 Assert.Equal(0, lb.Items.Count)
-                saved = LoadSavedProject(dir)
+                saved = LoadSavedProject("Desk")
                 Assert.Equal(1, saved.Favorites.Count)
                 Assert.Equal("Chloe", CType(saved.Favorites(1), clsFavorite).Title)
             End Sub)

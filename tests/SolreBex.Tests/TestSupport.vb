@@ -4,8 +4,8 @@ Imports MelraRex
 Imports SolreBex
 
 ''' <summary>
-''' What the runtime's tests share: generating a project and loading it as frmMain does, the
-''' containers and the menu of the main window in a shown host, finding controls, answering the
+''' What the runtime's tests share: generating a project beside the test host as the designer
+''' generates it beside the programs, the main window shown on it, finding controls, answering the
 ''' windows that open, and removing the project again.
 ''' </summary>
 Friend Module TestSupport
@@ -13,22 +13,17 @@ Friend Module TestSupport
     Friend Const NonPublicInstance As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     ''' <summary>
-    ''' A new folder under the temporary one, named prefix and a unique id, with the reference
-    ''' database that generation starts from.
+    ''' The test host's folder, which stands for the program's: the reference database, the skins
+    ''' and the report skins ship into it.
     ''' </summary>
-    Friend Function NewProjectFolder(ByVal prefix As String) As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), prefix & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "Reference"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reference", "Default.mdb"), Path.Combine(dir, "Reference", "Default.mdb"))
-        Return dir
-    End Function
+    Friend ReadOnly Home As String = AppDomain.CurrentDomain.BaseDirectory
 
     ''' <summary>
-    ''' A new project made from scratch in dir, on an MS Access database, with the Black skin.
+    ''' A new project made from scratch, on an MS Access database, with the Black skin.
     ''' </summary>
-    Friend Function NewProjectFromScratch(ByVal dir As String, ByVal projectName As String) As clsProject
+    Friend Function NewProjectFromScratch(ByVal projectName As String) As clsProject
         Dim prj As New clsProject
-        prj.ApplicationStartupPath = dir
+        prj.ApplicationStartupPath = Home
         prj.ProjectName = projectName
         prj.projectsubtype = clsProject.NEW_FROM_SKRATCH
         prj.CreateSchemaRelations = True
@@ -80,17 +75,17 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Projects\NAME\NAME.qap under dir.
+    ''' Projects\NAME\NAME.qap in the program's folder.
     ''' </summary>
-    Friend Function QapPath(ByVal dir As String, ByVal projectName As String) As String
-        Return Path.Combine(Path.Combine(Path.Combine(dir, "Projects"), projectName), projectName & ".qap")
+    Friend Function QapPath(ByVal projectName As String) As String
+        Return Path.Combine(Home, "Projects", projectName, projectName & ".qap")
     End Function
 
     ''' <summary>
-    ''' Generates the project as Projects\NAME\NAME.qap under dir, with its database.
+    ''' Generates the project as Projects\NAME\NAME.qap in the program's folder, with its database.
     ''' </summary>
-    Friend Sub GenerateProject(ByVal prj As clsProject, ByVal dir As String, ByVal projectName As String)
-        prj._FullFilename = QapPath(dir, projectName)
+    Friend Sub GenerateProject(ByVal prj As clsProject)
+        prj._FullFilename = QapPath(prj.ProjectName)
         prj.Progressbar = New DevExpress.XtraEditors.ProgressBarControl
         Assert.True(prj.Genere(), prj._messag)
     End Sub
@@ -108,84 +103,151 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Loads the generated project the way frmMain does, with a skin of the colours of the program's
-    ''' Black skin and none of its image files, which the test host's folder lacks.
+    ''' Generates Projects\Shop\Shop.qap: Customers (text, list, date, yes/no, decimal, link and image
+    ''' fields), Orders (a lookup on Customers) and extra tables, with rows; prepare, where given,
+    ''' changes the project before.
     ''' </summary>
-    Friend Function LoadProject(ByVal dir As String, ByVal projectName As String) As clsProject
-        Dim prj As New clsProject
-        prj.ApplicationStartupPath = dir
-        prj.ApplicationLanguage = "en"
-        prj.CreateSchemaRelations = True
-        Dim qap As String = QapPath(dir, projectName)
-        Assert.True(prj.Load(qap), prj._messag)
-        prj._FullFilename = qap
-        prj.MainFormSize = New Drawing.Size(900, 600)
-        Dim skin As String = Path.Combine(dir, "skin.xml")
-        File.WriteAllText(skin, "<Skin><MainForm DxSkin=""Black"" /><frm TopPadding=""10"" LeftPadding=""10"" BottomPadding=""10"" RowSpacing=""4"">" & _
-            "<FieldHeaderText BackColor=""235,235,235"" BackColor2=""235,235,235"" ForeColor=""0,0,0"" />" & _
-            "<FieldEditModeText BorderColor=""50,50,50"" ForeColor=""0,0,0"" />" & _
-            "<FieldViewModeText BackColor=""255,255,255"" BackColor2=""255,255,255"" ForeColor=""0,0,0"" />" & _
-            "<FieldReadOnlyText BackColor=""235,235,235"" BackColor2=""235,235,235"" ForeColor=""0,0,0"" /></frm>" & _
-            "<Menu Height=""30"" LeftPadding=""6""><Item Height=""26"" TopPadding=""4"" /></Menu></Skin>")
-        prj._Skin.Name = prj._SkinId
-        prj._Skin.Load(skin)
-        Return prj
-    End Function
-
-    ''' <summary>
-    ''' A shown window that hosts the containers.
-    ''' </summary>
-    Friend Function NewHost() As Form
-        Dim f As New Form
-        f.Size = New Drawing.Size(1000, 700)
-        f.Show()
-        Return f
-    End Function
-
-    ''' <summary>
-    ''' The container of table i (0-based) as frmMain creates it, inside a shown host.
-    ''' </summary>
-    Friend Function MakeContainer(ByVal prj As clsProject, ByVal main As frmMain, ByVal host As Control, ByVal i As Integer) As ucxContainer
-        Dim c As New ucxContainer(prj.Tables(i + 1))
-        c._project = prj
-        c._Parent = main
-        host.Controls.Add(c)
-        c.Init(i)
-        Return c
-    End Function
-
-    ''' <summary>
-    ''' The containers of the first count tables, as frmMain.Load makes them, handed to the main
-    ''' window with the project.
-    ''' </summary>
-    Friend Function MakeContainers(ByVal prj As clsProject, ByVal main As frmMain, ByVal host As Control, ByVal count As Integer) As List(Of ucxContainer)
-        Dim all As New List(Of ucxContainer)
-        For i As Integer = 0 To count - 1
-            all.Add(MakeContainer(prj, main, host, i))
+    Friend Sub MakeShop(ByVal extraTables As Integer, ByVal prepare As Action(Of clsProject))
+        Dim prj As clsProject = NewProjectFromScratch("Shop")
+        Dim c As clsTable = AddTable(prj, "Customers", "Customers", "Customer")
+        AddField(c, New BoundField, "Name", "String")
+        AddField(c, New BoundField, "City", "String")
+        AddField(c, New CalendarBoundField, "Since", "Date")
+        AddField(c, New CBBoundField, "Vip", "Bool")
+        AddField(c, New BoundField, "Balance", "Decimal")
+        CType(AddField(c, New LinkBoundField, "Site", "String"), LinkBoundField).DisplayMember = "Site"
+        AddField(c, New ImageBoundField, "Photo", "Binary")
+        Dim o As clsTable = AddTable(prj, "Orders", "Orders", "Order")
+        Dim cid As LBBoundField = AddField(o, New LBBoundField, "CustomerId", "Numeric")
+        cid.ValueMemberType = "Numeric"
+        AddField(o, New BoundField, "Product", "String")
+        For i As Integer = 1 To extraTables
+            Dim x As clsTable = AddTable(prj, "Extra" & i, "Extra " & i, "Extra " & i)
+            AddField(x, New BoundField, "Label", "String")
         Next
-        GetType(frmMain).GetField("_containers", NonPublicInstance).SetValue(main, all)
-        GetType(frmMain).GetField("_project", NonPublicInstance).SetValue(main, prj)
-        Return all
+        LinkOrdersToCustomers(prj, cid)
+        LoadListFields(prj)
+        AddSearch(c, "Customers", "Name", "Champ")
+        AddSearch(c, "Customers", "City", "Liste")
+        AddSearch(c, "Customers", "Since", "Champ")
+        AddSearch(c, "Customers", "Vip", "Champ")
+        AddSearch(c, "Customers", "Balance", "Champ")
+        AddSearch(o, "OrdersCustomersCustomerId", "Name", "Liste")
+        If prepare IsNot Nothing Then prepare(prj)
+
+        GenerateProject(prj)
+
+        Dim q As New QADataLayer.QADataLayer
+        q.ProviderName = prj.Database.ProviderName
+        q.ConnectionString = prj.ds.qadl.ConnectionString
+        Dim cnn As Data.Common.DbConnection = q.CreateConnection()
+        cnn.Open()
+        Dim png As Byte()
+        Using bmp As New Drawing.Bitmap(12, 8), ms As New MemoryStream
+            bmp.Save(ms, Drawing.Imaging.ImageFormat.Png)
+            png = ms.ToArray()
+        End Using
+        Dim rows()() As Object = {
+            New Object() {"Alice Martin", "Lyon", New Date(2019, 3, 14), True, 120.5D, "http://example.org/alice", png},
+            New Object() {"Bruno Keller", "Basel", New Date(2021, 7, 1), False, 0D, "http://example.org/bruno", png},
+            New Object() {"Chloe Dubois", "Lyon", New Date(2022, 11, 20), True, 75.25D, "http://example.org/chloe", png},
+            New Object() {"David Rossi", "Milan", New Date(2018, 1, 5), False, 300D, "http://example.org/david", png}}
+        For Each r As Object() In rows
+            ExecuteWithValues(q.CreateCommand(cnn, "INSERT INTO [Customers] ([Name], [City], [Since], [Vip], [Balance], [Site], [Photo]) VALUES (?, ?, ?, ?, ?, ?, ?)"), r)
+        Next
+        ExecuteWithValues(q.CreateCommand(cnn, "INSERT INTO [Orders] ([CustomerId], [Product]) VALUES (?, ?)"), 2, "Lamp")
+        cnn.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs body on the main window shown on the Shop project with extraTables extra tables;
+    ''' prepare, where given, changes the project before it is generated. The window is closed and
+    ''' the project removed afterwards.
+    ''' </summary>
+    Friend Sub WithShop(ByVal extraTables As Integer, ByVal prepare As Action(Of clsProject), ByVal body As Action(Of frmMain))
+        MakeShop(extraTables, prepare)
+        Dim main As frmMain = ShowMain("Shop")
+        Try
+            body(main)
+        Finally
+            CloseMain(main, "Shop")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The first error that the program's windows raised and the message loop caught, since the
+    ''' main window was shown.
+    ''' </summary>
+    Private raised As Exception
+    Private ReadOnly keepRaised As New Threading.ThreadExceptionEventHandler(Sub(s, e) If raised Is Nothing Then raised = e.Exception)
+
+    ''' <summary>
+    ''' The program's main window (its default instance, which the program's forms call) shown on
+    ''' the generated project, as the program opens Projects\NAME\NAME.qap. The program reads its
+    ''' skins' images from the folder of the running program, here the test host's: the shipped
+    ''' images are put there.
+    ''' </summary>
+    Friend Function ShowMain(ByVal projectName As String) As frmMain
+        Dim images As String = Path.Combine(Home, "skins", "application skins")
+        For Each f As String In Directory.GetFiles(images, "*", SearchOption.AllDirectories)
+            Dim target As String = Path.Combine(Application.StartupPath, "skins", "application skins", f.Substring(images.Length + 1))
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            File.Copy(f, target, True)
+        Next
+        raised = Nothing
+        AddHandler Application.ThreadException, keepRaised
+        Dim main As frmMain = Global.SolreBex.My.MyProject.Forms.frmMain
+        main.ProjectFile = QapPath(projectName)
+        main.StartupFolder = Home
+        main.Show()
+        Return main
     End Function
 
     ''' <summary>
-    ''' The main window's menu as frmMain.Load builds it, up to its Load. The skin's image files are
-    ''' missing from the test host's folder: blank images stand in.
+    ''' Closes the main window, which disposes of its project, drops the program's windows as the
+    ''' end of the program does, deletes the project's folder and fails on an error that the
+    ''' windows raised meanwhile.
     ''' </summary>
-    Friend Function PrepareMenu(ByVal main As frmMain, ByVal prj As clsProject) As clsMenu
-        Dim m As clsMenu = main.Menu1
-        m.iml = New Collection
-        m.imllh = New Collection
-        m.imlrh = New Collection
-        m._MenuItems = New Collection
-        m._parent = main
-        m.BindSkin(prj)
-        For Each f As Reflection.FieldInfo In GetType(clsMenu).GetFields(NonPublicInstance)
-            If f.FieldType Is GetType(Drawing.Image) Then f.SetValue(m, New Drawing.Bitmap(4, 20))
+    Friend Sub CloseMain(ByVal main As frmMain, ByVal projectName As String)
+        main.Close()
+        For Each p As Reflection.PropertyInfo In GetType(Global.SolreBex.My.MyProject.MyForms).GetProperties()
+            p.SetValue(Global.SolreBex.My.MyProject.Forms, Nothing, Nothing)
         Next
-        m._ItemWidth = 80
-        Return m
+        RemoveHandler Application.ThreadException, keepRaised
+        Directory.Delete(Path.Combine(Home, "Projects", projectName), True)
+        Assert.Null(raised)
+    End Sub
+
+    ''' <summary>
+    ''' The project the main window runs on.
+    ''' </summary>
+    Friend Function ProjectOf(ByVal main As frmMain) As clsProject
+        Return main.UcMain1.UcFavorite1._prj
     End Function
+
+    ''' <summary>
+    ''' The project as its .qap holds it now.
+    ''' </summary>
+    Friend Function LoadSavedProject(ByVal projectName As String) As clsProject
+        Dim saved As New clsProject
+        saved.ApplicationStartupPath = Home
+        Assert.True(saved.Load(QapPath(projectName)), saved._messag)
+        Return saved
+    End Function
+
+    ''' <summary>
+    ''' The text of the main window's status bar that tells the table and its number of rows.
+    ''' </summary>
+    Friend Function StatusText(ByVal main As frmMain) As String
+        Return main.StatusStrip1.Items.Item(1).Text
+    End Function
+
+    ''' <summary>
+    ''' Raises an event of a control as the control does, by its On method: OnClick, OnLostFocus.
+    ''' </summary>
+    Friend Sub Raise(ByVal c As Control, ByVal onEvent As String)
+        GetType(Control).GetMethod(onEvent, NonPublicInstance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
 
     Friend Function FindControl(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         For Each ctl As Control In parent.Controls
@@ -212,23 +274,49 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Runs action while a timer answers every modal window that opens with answer.
+    ''' Runs action while a timer answers every window that opens with answer, and again each time
+    ''' it is shown again (the program reuses its forms' default instances).
     ''' </summary>
     Friend Sub WithEveryDialog(ByVal answer As Action(Of Form), ByVal action As Action)
         WithDialogsAnswered(answer, action, False)
     End Sub
 
+    ''' <summary>
+    ''' Runs steps on the window once the timer's answer has returned, so that the windows they open
+    ''' are answered too; an error in them is kept as one that the message loop caught.
+    ''' </summary>
+    Friend Sub Later(ByVal f As Form, ByVal steps As Action)
+        f.BeginInvoke(New MethodInvoker(Sub()
+                                            Try
+                                                steps()
+                                            Catch ex As Exception
+                                                If raised Is Nothing Then raised = ex
+                                            End Try
+                                        End Sub))
+    End Sub
+
     Private Sub WithDialogsAnswered(ByVal answer As Action(Of Form), ByVal action As Action, ByVal firstOnly As Boolean)
-        Dim known As New List(Of Form)
+        Dim shown As New List(Of Form)
         For Each f As Form In Application.OpenForms
-            known.Add(f)
+            If f.Visible Then shown.Add(f)
         Next
+        Dim hidden As EventHandler = Sub(f, e) If Not CType(f, Form).Visible Then shown.Remove(CType(f, Form))
         Dim t As New Timer
         t.Interval = 200
         AddHandler t.Tick, Sub()
+                               ' After an error the windows are closed, the last one first, so that
+                               ' the test ends.
+                               For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                                   Dim f As Form = Application.OpenForms(i)
+                                   If raised IsNot Nothing AndAlso f.Modal AndAlso f.Visible Then
+                                       f.Close()
+                                       Exit Sub
+                                   End If
+                               Next
                                For Each f As Form In Application.OpenForms
-                                   If Not known.Contains(f) AndAlso f.Visible Then
-                                       If firstOnly Then t.Stop() Else known.Add(f)
+                                   If f.Visible AndAlso Not shown.Contains(f) Then
+                                       If firstOnly Then t.Stop() Else shown.Add(f)
+                                       AddHandler f.VisibleChanged, hidden
                                        answer(f)
                                        Exit Sub
                                    End If
@@ -240,17 +328,6 @@ Friend Module TestSupport
         Finally
             t.Stop()
             t.Dispose()
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Disposes of the project and deletes its folder; a folder still in use stays.
-    ''' </summary>
-    Friend Sub RemoveProjectFolder(ByVal dir As String, ByVal prj As clsProject)
-        prj.Dispose()
-        Try
-            Directory.Delete(dir, True)
-        Catch ex As IOException
         End Try
     End Sub
 End Module
