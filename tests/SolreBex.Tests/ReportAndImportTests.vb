@@ -4,9 +4,9 @@ Imports MelraRex
 Imports SolreBex
 
 ''' <summary>
-''' The runtime's report and import jobs through the main window's buttons and the windows they
-''' open: the report manager, the report wizard, the launch with its error list, the PDF viewer
-''' and the import wizard.
+''' The runtime's report, print and import jobs through the main window's buttons and the windows
+''' they open: the report manager, the report wizard, the launch with its error list and its
+''' favourites, the PDF viewer with its print dialog and the import wizard.
 ''' </summary>
 Public Class ReportAndImportTests
 
@@ -14,6 +14,17 @@ Public Class ReportAndImportTests
         Dim f As New clsField
         f.TableName = tbl : f.FieldName = fld : f.FieldHeader = fld : f.FilterType = "Champ"
         Return f
+    End Function
+
+    ''' <summary>
+    ''' A report of the project on Customers, A4 portrait in the classic report skin.
+    ''' </summary>
+    Private Shared Function AddReport(ByVal prj As clsProject, ByVal title As String, ByVal reportType As String) As clsReportItem
+        Dim r As New clsReportItem
+        r._parent = prj : r.Title = title : r.TableName = "Customers" : r.ReportType = reportType
+        r.PageSize = "A4" : r.PageOrientation = "Portrait" : r._SkinId = "ReportClassic"
+        prj.Reports.Add(r)
+        Return r
     End Function
 
     ''' <summary>
@@ -83,14 +94,8 @@ Public Class ReportAndImportTests
         Dim pdf As String = Path.Combine(Home, "Reference", "Bin", "common.dlo")
         WithShop(0,
             Sub(prj)
-                For Each title As String In New String() {"Broken", "By city"}
-                    Dim r As New clsReportItem
-                    r._parent = prj : r.Title = title : r.TableName = "Customers"
-                    r.PageSize = "A4" : r.PageOrientation = "Portrait" : r._SkinId = "ReportClassic"
-                    r.ReportType = If(title = "Broken", "list report", "detail report")
-                    prj.Reports.Add(r)
-                Next
-                Dim byCity As clsReportItem = prj.Reports(2)
+                AddReport(prj, "Broken", "list report")
+                Dim byCity As clsReportItem = AddReport(prj, "By city", "detail report")
                 byCity.ReportFields.Add(Field("Customers", "Name"))
                 byCity.ReportFields.Add(Field("Customers", "City"))
                 byCity.FilterFields.Add(Field("Customers", "City"))
@@ -146,6 +151,100 @@ Public Class ReportAndImportTests
                 Dim reader As New iTextSharp.text.pdf.PdfReader(pdf)
                 Assert.Equal(2, reader.NumberOfPages)
                 reader.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The launch's favourite button keeps the report with its filter value, and the launch is
+    ''' closed on another value after; the favourite, opened from the panel, shows the launch of
+    ''' that report on its own value.
+    ''' </summary>
+    <Fact>
+    Public Sub AReportFavouriteIsKeptWithItsFilterValueAndOpensTheLaunchOnIt()
+        WithShop(0,
+            Sub(prj) AddReport(prj, "By city", "detail report").FilterFields.Add(Field("Customers", "City")),
+            Sub(main)
+                Dim city As Func(Of frmReportLaunch, ucStringField) = Function(l) FindControl(Of ucStringField)(l, "ucFieldCustomers.City")
+                WithEveryDialog(
+                    Sub(f)
+                        If TypeOf f Is frmReportMgr Then
+                            Dim mgr As frmReportMgr = CType(f, frmReportMgr)
+                            Later(f, Sub()
+                                         mgr.SetselectedRow(0)
+                                         mgr.Launch.PerformClick()
+                                         mgr.Close.PerformClick()
+                                     End Sub)
+                        ElseIf TypeOf f Is frmReportLaunch Then
+                            Dim launch As frmReportLaunch = CType(f, frmReportLaunch)
+                            Later(f, Sub()
+                                         city(launch).CheckBox1.Checked = True
+                                         city(launch).TextBox1.Text = "Lyon"
+                                         FindControl(Of DevExpress.XtraEditors.SimpleButton)(launch.UcSearch1, "favorite").PerformClick()
+                                         city(launch).TextBox1.Text = "Basel"
+                                         launch.Closebtn.PerformClick()
+                                     End Sub)
+                        ElseIf TypeOf f Is frmEditFavorite Then
+                            CType(f, frmEditFavorite).OkBtn.PerformClick()
+                        End If
+                    End Sub,
+                    Sub() main.ReportsButton.PerformClick())
+
+                Dim saved As clsProject = LoadSavedProject("Shop")
+                Assert.Equal(1, saved.Favorites.Count)
+                Dim fav As clsFavorite = saved.Favorites(1)
+                Assert.Equal("By city|2|" & CType(saved.Reports(1), clsReportItem).GuidID, fav.Title & "|" & fav.FavoriteType & "|" & fav.TableName)
+                Dim p As clsField = fav.Parameters(1)
+                Assert.Equal("City=Lyon", p.FieldName & p.OperSymbol & p.FirstOperValue)
+
+                ' The panel lists it among the report favourites; Go opens the launch on Lyon.
+                Dim panel As ucFavorite = main.UcMain1.UcFavorite1
+                Dim lb As DevExpress.XtraEditors.ImageListBoxControl = FindControl(Of DevExpress.XtraEditors.ImageListBoxControl)(panel, "ListBoxControl1")
+                Assert.Equal("By city", lb.Items(0).ToString)
+                Dim opened As String = Nothing
+                lb.SelectedIndex = 0
+                WithEveryDialog(
+                    Sub(f)
+                        Dim launch As frmReportLaunch = CType(f, frmReportLaunch)
+                        opened = launch.RepTitle.Text & "|" & city(launch).CheckBox1.Checked & "|" & city(launch).TextBox1.Text
+                        launch.Closebtn.PerformClick()
+                    End Sub,
+                    Sub() Raise(panel.GoBtn, "OnClick"))
+                Assert.Equal("By city|True|Lyon", opened)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Print on a record prints its form and its child list: the report is written anew, and the
+    ''' viewer, told its pages, opens the print dialog while it loads.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintOnARecordWritesItsFormAndChildListAndTheViewerOpensThePrintDialog()
+        Dim pdf As String = Path.Combine(Home, "Reference", "Bin", "common.dlo")
+        WithShop(0, Nothing,
+            Sub(main)
+                File.Delete(pdf)
+                main.GetContainerByTableName("Customers").ViewForm("View", 1)
+                ' The viewer prints while it loads, and is closed once it has loaded.
+                Dim v As PDFViewer = Global.SolreBex.My.MyProject.Forms.PDFViewer
+                AddHandler v.Shown, Sub() v.CloseBtn.PerformClick()
+                Dim pages As Integer, dialogs As Integer
+                WithEveryDialog(
+                    Sub(f)
+                        If f IsNot v Then
+                            dialogs += 1
+                            pages = v.PageCount
+                            f.Close()
+                        End If
+                    End Sub,
+                    Sub() main.PrintButton.PerformClick())
+
+                Assert.Equal(1, dialogs)
+                Dim reader As New iTextSharp.text.pdf.PdfReader(pdf)
+                Assert.Equal(reader.NumberOfPages, pages)
+                Dim content As String = Text.Encoding.GetEncoding(28591).GetString(reader.GetPageContent(1))
+                reader.Close()
+                Assert.Contains("(Bruno Keller)Tj", content)
+                Assert.Contains("(Lamp)Tj", content)
             End Sub)
     End Sub
 
