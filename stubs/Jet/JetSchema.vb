@@ -47,14 +47,15 @@ Namespace Global.System.Data.OleDb
                 dt = NewTable(schema, "PK_TABLE_CATALOG PK_TABLE_SCHEMA PK_TABLE_NAME PK_COLUMN_NAME FK_TABLE_CATALOG FK_TABLE_SCHEMA " & _
                               "FK_TABLE_NAME FK_COLUMN_NAME ORDINAL:Int64 UPDATE_RULE DELETE_RULE PK_NAME FK_NAME")
                 names = {Nothing, Nothing, "PK_TABLE_NAME", Nothing, Nothing, "FK_TABLE_NAME"}
-                If cn.Sqlite IsNot Nothing AndAlso TableList(cn, True).ContainsKey(JetSql.ForeignKeyTable) Then
-                    For Each r As Object() In Query(cn, "SELECT PK_TABLE_NAME, PK_COLUMN_NAME, FK_TABLE_NAME, FK_COLUMN_NAME, FK_NAME FROM " & JetSql.ForeignKeyTable)
-                        dt.Rows.Add(Nothing, Nothing, r(0), r(1), Nothing, Nothing, r(2), r(3), 1, "NO ACTION", "NO ACTION", "PrimaryKey", r(4))
-                    Next
-                End If
-                ' Foreign keys that the file's own tables declare (REFERENCES), when not listed above.
                 If cn.Sqlite IsNot Nothing Then
-                    For Each t As KeyValuePair(Of String, String) In TableList(cn)
+                    Dim tables As SortedDictionary(Of String, String) = TableList(cn, True)
+                    If tables.ContainsKey(JetSql.ForeignKeyTable) Then
+                        For Each r As Object() In Query(cn, "SELECT PK_TABLE_NAME, PK_COLUMN_NAME, FK_TABLE_NAME, FK_COLUMN_NAME, FK_NAME FROM " & JetSql.ForeignKeyTable)
+                            dt.Rows.Add(Nothing, Nothing, r(0), r(1), Nothing, Nothing, r(2), r(3), 1, "NO ACTION", "NO ACTION", "PrimaryKey", r(4))
+                        Next
+                    End If
+                    ' Foreign keys that the file's own tables declare (REFERENCES), when not listed above.
+                    For Each t As KeyValuePair(Of String, String) In tables
                         If t.Value <> "TABLE" Then Continue For
                         For Each r As Object() In Query(cn, "PRAGMA foreign_key_list(""" & t.Key.Replace("""", """""") & """)")
                             ' id, seq, table, from, to (Null when the parent's primary key is meant), ...
