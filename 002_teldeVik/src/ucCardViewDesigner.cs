@@ -136,9 +136,9 @@ namespace TeldeVik
 			}
 
 			chkImage.Checked = _tbl.ViewImage && !(defaults && cboImage.Items.Count == 1);
-			chkTitle.Checked = _tbl.ViewTitle;
-			chkSubTitle.Checked = _tbl.ViewSubTitle;
-			chkDescription.Checked = _tbl.ViewDescription;
+			chkTitle.Checked = _tbl.ViewTitle && !(defaults && cboTitle.SelectedIndex == 0);
+			chkSubTitle.Checked = _tbl.ViewSubTitle && !(defaults && cboSubTitle.SelectedIndex == 0);
+			chkDescription.Checked = _tbl.ViewDescription && !(defaults && cboDescription.SelectedIndex == 0);
 			chkHeader.Checked = _tbl.ViewHeader;
 			numStyle.Value = Math.Max(numStyle.Minimum, Math.Min(numStyle.Maximum, _tbl.CardStyle));
 			numCardWidth.Value = Math.Max(numCardWidth.Minimum, Math.Min(numCardWidth.Maximum, _tbl.ItemWidth));

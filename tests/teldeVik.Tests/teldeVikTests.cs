@@ -95,12 +95,18 @@ namespace teldeVik.Tests
 
 	public class CardViewDesignerTests
 	{
-		[Fact]
-		public void Defaults_OnATableWithoutImageField_ShowNoEmptyListField()
+		[Theory]
+		[InlineData("Subject,Author,Body", true, true, true)]
+		[InlineData("First,Second", true, true, false)]
+		[InlineData("Label", true, false, false)]
+		public void Defaults_OnATableWithoutImageField_TickOnlyTheFilledParts(string fields, bool title, bool subTitle, bool description)
 		{
-			clsTable tbl = new clsProject().NewTable();
+			clsProject prj = new clsProject();
+			clsTable tbl = prj.NewTable();
 			tbl.TableName = "Notes";
-			foreach (string name in new[] { "Subject", "Author", "Body" })
+			tbl.ListType = "CardsGallery";
+			string[] names = fields.Split(',');
+			foreach (string name in names)
 			{
 				BoundField bf = new BoundField();
 				bf.DataField = name;
@@ -110,9 +116,13 @@ namespace teldeVik.Tests
 			using (ucCardViewDesigner designer = new ucCardViewDesigner())
 			{
 				designer.init(tbl);
-				// The image slot stays empty and unticked; title, subtitle and description are filled.
+				// The image slot stays empty and unticked; title, subtitle and description take the
+				// other fields in order, and only a filled part starts ticked.
 				Assert.False(tbl.ViewImage);
-				Assert.Equal(new[] { "", "Subject", "Author", "Body" }, tbl.ListFields.Cast<clsField>().Select(f => f.FieldName));
+				Assert.Equal(new[] { title, subTitle, description }, new[] { tbl.ViewTitle, tbl.ViewSubTitle, tbl.ViewDescription });
+				Assert.Equal(new[] { "" }.Concat(names).Concat(Enumerable.Repeat("", 3 - names.Length)), tbl.ListFields.Cast<clsField>().Select(f => f.FieldName));
+				tbl.CheckObjects();
+				Assert.Equal(0, prj.dtErrors.Rows.Count);
 			}
 		}
 	}
