@@ -201,6 +201,7 @@ Public Class frmMain
     Private Sub ImportButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportButton.Click
         frmImportData._prj = _project
         frmImportData.ShowDialog()
+        _project.Save()
         current._loadData = True
         current.LoadData()
     End Sub

@@ -293,6 +293,7 @@ Public Class ReportAndImportTests
                 Dim c As ucxContainer = main.GetContainerByTableName("Customers")
                 Assert.Equal(6, c._dt.Rows.Count)
                 Assert.Equal("Zurich", c._dt.Select("[Name] = 'Felix Roth'")(0)("City"))
+                Assert.Equal(src, LoadSavedProject("Shop").ImportData.GetImportDataItem("Customers").DataSource)
             End Sub)
     End Sub
 End Class
