@@ -170,7 +170,7 @@ Namespace Global.System.Data.OleDb
             Return list
         End Function
 
-        Private Shared Function Query(ByVal cn As OleDbConnection, ByVal sql As String, Optional ByVal p As String = Nothing) As List(Of Object())
+        Friend Shared Function Query(ByVal cn As OleDbConnection, ByVal sql As String, Optional ByVal p As String = Nothing) As List(Of Object())
             Dim rows As New List(Of Object())
             Using cmd As SqliteCommand = cn.Sqlite.CreateCommand()
                 cmd.CommandText = sql

@@ -1,6 +1,9 @@
 ' Stands in for the Jet 4.0 database engine (MS Access .mdb files): the Jet SQL that the project
 ' sends, turned into SQLite SQL. Foreign-key constraints, which SQLite cannot add to an existing
-' table, are kept in the file's own table __JetForeignKeys, where the schema read finds them.
+' table, are kept in the file's own table __JetForeignKeys, where the schema read finds them, and
+' enforced by SQLite triggers made with them. A change that a foreign key refuses, by those
+' triggers or by SQLite's own check of the keys that tables declare, gets Jet's message naming
+' the related table.
 Imports System.Collections.Generic
 Imports System.Globalization
 Imports System.Text
@@ -21,6 +24,12 @@ Namespace Global.System.Data.OleDb
         Private Shared ReadOnly JetDate As New Regex("#([^#]+)#")
         Private Shared ReadOnly Ddl As New Regex("^\s*(CREATE\s+TABLE|ALTER\s+TABLE)\b", RegexOptions.IgnoreCase)
         Private Shared ReadOnly Counter As New Regex("(\x01\d+\x01)\s+COUNTER\b", RegexOptions.IgnoreCase)
+        Private Shared ReadOnly TargetTable As New Regex("^\s*(?:INSERT\s+INTO|UPDATE|DELETE\s+FROM)\s+(""(?:[^""]|"""")+""|[^\s(]+)", RegexOptions.IgnoreCase)
+
+        ' Jet's words for a change refused by a relationship: a parent row that other rows reference,
+        ' and a child row whose parent does not exist.
+        Private Const RelatedRecords As String = "The record cannot be deleted or changed because table '{0}' includes related records."
+        Private Const RecordRequired As String = "You cannot add or change a record because a related record is required in table '{0}'."
 
         ''' <summary>
         ''' Jet strings in double quotes become SQLite strings, bracketed names become quoted names,
@@ -152,11 +161,81 @@ Namespace Global.System.Data.OleDb
                         cmd.CommandText = "DELETE FROM " & ForeignKeyTable & " WHERE lower(FK_NAME) = lower(@name)"
                     End If
                     count = cmd.ExecuteNonQuery()
+                    cmd.CommandText = If(add.Success, CreateTriggers(add), DropTriggers(Name(drop.Groups(2).Value)))
+                    cmd.ExecuteNonQuery()
                 End Using
             Catch ex As SqliteException
                 Throw New OleDbException(ex.Message, ex)
             End Try
             Return True
+        End Function
+
+        Private Shared Function Quote(ByVal name As String) As String
+            Return """" & name.Replace("""", """""") & """"
+        End Function
+
+        ''' <summary>
+        ''' The triggers of a relationship: a parent row that child rows name can be neither deleted
+        ''' nor given another key, and a child row's key, unless Null, must name a parent row.
+        ''' </summary>
+        Private Shared Function CreateTriggers(ByVal add As Match) As String
+            Dim fk As String = Name(add.Groups(2).Value)
+            Dim child As String = Quote(Name(add.Groups(1).Value)), childKey As String = Quote(Name(add.Groups(3).Value))
+            Dim parent As String = Quote(Name(add.Groups(4).Value)), parentKey As String = Quote(Name(add.Groups(5).Value))
+            Dim related As String = String.Format(RelatedRecords, Name(add.Groups(1).Value)).Replace("'", "''")
+            Dim required As String = String.Format(RecordRequired, Name(add.Groups(4).Value)).Replace("'", "''")
+            Dim hasChildren As String = "EXISTS (SELECT 1 FROM " & child & " WHERE " & childKey & " = OLD." & parentKey & ")"
+            Dim noParent As String = "NEW." & childKey & " IS NOT NULL AND NOT EXISTS (SELECT 1 FROM " & parent & " WHERE " & parentKey & " = NEW." & childKey & ")"
+            Return "CREATE TRIGGER " & Quote(fk & "#delete") & " BEFORE DELETE ON " & parent & " WHEN " & hasChildren & _
+                " BEGIN SELECT RAISE(ABORT, '" & related & "'); END; " & _
+                "CREATE TRIGGER " & Quote(fk & "#update") & " BEFORE UPDATE OF " & parentKey & " ON " & parent & " WHEN NEW." & parentKey & " IS NOT OLD." & parentKey & " AND " & hasChildren & _
+                " BEGIN SELECT RAISE(ABORT, '" & related & "'); END; " & _
+                "CREATE TRIGGER " & Quote(fk & "#insert") & " BEFORE INSERT ON " & child & " WHEN " & noParent & _
+                " BEGIN SELECT RAISE(ABORT, '" & required & "'); END; " & _
+                "CREATE TRIGGER " & Quote(fk & "#change") & " BEFORE UPDATE OF " & childKey & " ON " & child & " WHEN " & noParent & _
+                " BEGIN SELECT RAISE(ABORT, '" & required & "'); END"
+        End Function
+
+        Private Shared Function DropTriggers(ByVal fk As String) As String
+            Dim sql As String = ""
+            For Each part As String In New String() {"#delete", "#update", "#insert", "#change"}
+                sql &= "DROP TRIGGER IF EXISTS " & Quote(fk & part) & "; "
+            Next
+            Return sql
+        End Function
+
+        ''' <summary>
+        ''' The message for a statement that SQLite refused: a change that a foreign key refuses in
+        ''' Jet's words, any other refusal as SQLite gives it. SQLite's own check of declared keys does
+        ''' not say which key failed: the statement is run again with the check put off, inside a
+        ''' savepoint that is rolled back, and the first row it leaves without a parent tells.
+        ''' </summary>
+        Public Shared Function RefusalMessage(ByVal cn As OleDbConnection, ByVal cmd As SqliteCommand, ByVal ex As SqliteException) As String
+            Dim detail As String = ex.Message.Substring(ex.Message.LastIndexOf(vbLf) + 1).Trim()
+            If detail.EndsWith("includes related records.") OrElse detail.StartsWith("You cannot add or change a record") Then Return detail
+            Dim target As Match = TargetTable.Match(cmd.CommandText)
+            If detail <> "FOREIGN KEY constraint failed" OrElse Not target.Success Then Return ex.Message
+            Dim orphans As New List(Of Object())
+            Using sp As SqliteCommand = cn.Sqlite.CreateCommand()
+                sp.CommandText = "SAVEPOINT jet_refusal; PRAGMA defer_foreign_keys = ON"
+                sp.ExecuteNonQuery()
+                Try
+                    Dim before As New List(Of String)
+                    For Each r As Object() In JetSchema.Query(cn, "PRAGMA foreign_key_check")
+                        before.Add(String.Join("|", r))
+                    Next
+                    cmd.ExecuteNonQuery()
+                    orphans = JetSchema.Query(cn, "PRAGMA foreign_key_check").FindAll(Function(r) Not before.Contains(String.Join("|", r)))
+                Finally
+                    sp.CommandText = "ROLLBACK TO jet_refusal; RELEASE jet_refusal"
+                    sp.ExecuteNonQuery()
+                End Try
+            End Using
+            If orphans.Count = 0 Then Return ex.Message
+            ' A row of foreign_key_check holds the child table, its row id, the parent table and the key's number.
+            Dim table As String = target.Groups(1).Value.Trim(""""c).Replace("""""", """")
+            If String.Equals(CStr(orphans(0)(0)), table, StringComparison.OrdinalIgnoreCase) Then Return String.Format(RecordRequired, orphans(0)(2))
+            Return String.Format(RelatedRecords, orphans(0)(0))
         End Function
 
     End Class

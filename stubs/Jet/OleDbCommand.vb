@@ -130,7 +130,7 @@ Namespace Global.System.Data.OleDb
             Try
                 Return action(_inner)
             Catch ex As SqliteException
-                Throw New OleDbException(ex.Message, ex)
+                Throw New OleDbException(JetSql.RefusalMessage(cn, _inner, ex), ex)
             End Try
         End Function
 

@@ -87,8 +87,9 @@ Namespace Global.System.Data.OleDb
                     _sqlite = New SqliteConnection("Data Source=" & path & ";Version=3;")
                     _sqlite.Open()
                     ' An SQLite file is checked only when it is read: read its schema now, as Jet does.
+                    ' The foreign keys that tables declare are enforced, as Jet enforces relationships.
                     Using cmd As SqliteCommand = _sqlite.CreateCommand()
-                        cmd.CommandText = "SELECT count(*) FROM sqlite_master"
+                        cmd.CommandText = "PRAGMA foreign_keys = ON; SELECT count(*) FROM sqlite_master"
                         cmd.ExecuteScalar()
                     End Using
                 End If

@@ -121,7 +121,7 @@ Public Class ProjectJobsTests
 
         Dim mdb As String = Path.Combine(Home, "Projects", name, "Data", name & ".mdb")
         Assert.Equal({"Clients", "Orders", "_vw__Orders"},
-                     Query(mdb, "SELECT name FROM sqlite_master WHERE name NOT LIKE '\_\_%' ESCAPE '\' AND name NOT LIKE 'sqlite%' ORDER BY name"))
+                     Query(mdb, "SELECT name FROM sqlite_master WHERE type <> 'trigger' AND name NOT LIKE '\_\_%' ESCAPE '\' AND name NOT LIKE 'sqlite%' ORDER BY name"))
         Assert.Equal({"OrdersClientsClientId|Orders|ClientId|Clients|Id"}, Query(mdb, "SELECT * FROM __JetForeignKeys"))
 
         Dim loaded As clsProject = LoadProjectFile(Path.Combine(Home, "Projects", name, name & ".qap"))

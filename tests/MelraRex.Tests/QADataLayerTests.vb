@@ -5,7 +5,7 @@ Imports MelraRex
 ''' </summary>
 Public Class QADataLayerTests
 
-    ''' <summary>A new database with a Customers table.</summary>
+    ''' <summary>A new database with a Customers table, and Orders whose CustomerId refers to it.</summary>
     Private Shared Function NewDatabase(ByRef tbl As clsTable) As QADataLayer.QADataLayer
         Dim prj As New clsProject
         tbl = prj.NewTable()
@@ -14,6 +14,10 @@ Public Class QADataLayerTests
         AddField(tbl, New BoundField, "Price", "Decimal")
         AddField(tbl, New CalendarBoundField, "Since")
         AddField(tbl, New CBBoundField, "Paid")
+        Dim orders As clsTable = prj.NewTable()
+        orders.TableName = "Orders"
+        AddField(orders, New BoundField, "CustomerId", "Numeric")
+        prj.CreateRelation("Orders", "CustomerId", "Customers", "Id")
         CreateDatabase(prj)
         Return prj.ds.qadl
     End Function
@@ -70,6 +74,20 @@ Public Class QADataLayerTests
         qadl.DataTableUpdate(dt, "SELECT * FROM [Missing]")
         Assert.True(dt.HasErrors)
         Assert.NotEqual("", dt.GetErrors()(0).RowError)
+
+        ' A customer that an order names is not deleted; the row's message names the orders' table.
+        AddRows(tbl._parent, "Customers", New Object() {Nothing, "Ann"}, New Object() {Nothing, "Bob"})
+        AddRows(tbl._parent, "Orders", New Object() {Nothing, 1})
+        Dim customers As New DataTable
+        qadl.DataTableFill(customers, "SELECT * FROM [Customers]")
+        customers.Rows(0).Delete()
+        customers.Rows(1).Delete()
+        qadl.DataTableUpdate(customers, "SELECT * FROM [Customers]")
+        Assert.Equal("The record cannot be deleted or changed because table 'Orders' includes related records.", customers.GetErrors()(0).RowError)
+        Assert.Single(customers.GetErrors())
+        customers = New DataTable
+        qadl.DataTableFill(customers, "SELECT * FROM [Customers]")
+        Assert.Equal("Ann", customers.Rows.Cast(Of DataRow).Single()("Name"))
     End Sub
 
 End Class
