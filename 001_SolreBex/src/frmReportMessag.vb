@@ -66,7 +66,7 @@ Public Class frmReportMessag
             End Try
 
             ' Columns come from the first error row, so at least one error row is expected.
-            For i As Integer = 0 To rw(0).ItemArray.Length - 1
+            For i As Integer = 0 To rw(0).Table.Columns.Count - 1
                 column = New DataGridViewTextBoxColumn()
                 column.Name = rw(0).Table.Columns(i).Caption
                 column.DataPropertyName = column.Name
@@ -91,10 +91,11 @@ Public Class frmReportMessag
                 DataGridView1.Rows(i).Cells(0).Value = rw(i).RowError
                 Dim k As String
                 k = rw(i).GetColumnError(1)
-                For j As Integer = 0 To rw(i).ItemArray.Length - 1
+                For j As Integer = 0 To rw(i).Table.Columns.Count - 1
                     k = rw(i).GetColumnError(j)
                     ' The offset of 2 skips the message and line number columns.
-                    DataGridView1.Rows(i).Cells(j + 2).Value = rw(i).Item(j).ToString()
+                    ' A row whose delete was refused shows the values it had.
+                    DataGridView1.Rows(i).Cells(j + 2).Value = rw(i).Item(j, If(rw(i).RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Default)).ToString()
                 Next
             Next
 

@@ -98,6 +98,11 @@ Namespace Global.QADataLayer
                     cn.Open()
                     da.Update(dt)
                 End Using
+                ' A refused row fails the update, with the rows' messages, as a refused statement does.
+                If dt.HasErrors Then
+                    _ErrorMessage = String.Join(vbCrLf, Array.ConvertAll(dt.GetErrors(), Function(r) r.RowError))
+                    Return False
+                End If
                 Return True
             Catch ex As Exception
                 _ErrorMessage = ex.Message

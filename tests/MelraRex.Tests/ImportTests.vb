@@ -175,21 +175,35 @@ Public Class ImportTests
     Public Sub RowRejectedByTheDatabaseIsReportedOnTheTargetTable()
         Dim prj As clsProject = NewProject()
         Exec(prj.ds.qadl, "CREATE UNIQUE INDEX [CustomersName] ON [Customers] ([Name])")
+        ' The relation as Generate adds it, and an order of Bruno's.
+        Exec(prj.ds.qadl, prj.GetRelation("Orders", "CustomerId").GetSQLCreateFKConstraints())
+        Exec(prj.ds.qadl, "INSERT INTO [Orders] ([CustomerId], [Product]) VALUES (?, ?)", 2, "Desk")
         Dim src As String = NewSource(1)
         Dim qadl As New QADataLayer.QADataLayer
         qadl.ConnectionString = Jet & src & ";User Id=admin;Password=;"
         Exec(qadl, "INSERT INTO [NewCustomers] VALUES (?, ?, ?)", 5, "Alice", "Paris")
+        Exec(qadl, "INSERT INTO [NewCustomers] VALUES (?, ?, ?)", 6, "Alice", "Nice")
         Dim idi As clsImportDataItem = SelectItem(prj, "Customers", src, "mdb", "NewCustomers")
         Map(idi, "Name", "CustName")
+        idi.DataImportOption = 0
 
         Assert.True(prj.ImportData.ImportData())
 
-        ' What frmReportMessag lists: the rejected row, with the database's message.
-        Assert.True(idi.DtTargetTable.HasErrors)
-        Dim bad() As DataRow = idi.DtTargetTable.GetErrors()
-        Assert.Single(bad)
-        Assert.Equal("Alice", bad(0)("Name"))
-        Assert.NotEqual("", bad(0).RowError)
+        ' What frmReportMessag lists: Bruno, whom an order names, is not erased, and the second
+        ' Alice is refused by the index, each with the database's message.
+        Dim report As New SolreBex.frmReportMessag
+        report._IsReportErrors = False
+        report._project = prj
+        report.Show()
+        Dim listed As New List(Of String)
+        For Each r As Windows.Forms.DataGridViewRow In CType(report.Controls.Find("DataGridView1", True)(0), Windows.Forms.DataGridView).Rows
+            If Not r.IsNewRow Then listed.Add(r.Cells(3).Value & ": " & CStr(r.Cells(0).Value).Split(CChar(vbLf))(0))
+        Next
+        report.Close()
+        Assert.Equal(2, listed.Count)
+        Assert.Equal("Bruno: The record cannot be deleted or changed because table 'Orders' includes related records.", listed(0))
+        Assert.StartsWith("Alice: ", listed(1))
+        Assert.Equal(New String() {"Alice", "Bruno", "Bruno K."}, Read(prj, "SELECT [Name] FROM [Customers] ORDER BY [Name]").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>

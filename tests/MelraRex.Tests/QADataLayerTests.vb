@@ -75,16 +75,17 @@ Public Class QADataLayerTests
         Assert.True(dt.HasErrors)
         Assert.NotEqual("", dt.GetErrors()(0).RowError)
 
-        ' A customer that an order names is not deleted; the row's message names the orders' table.
+        ' A customer that an order names is not deleted: the update fails with the message, which
+        ' names the orders' table, and the row keeps it.
         AddRows(tbl._parent, "Customers", New Object() {Nothing, "Ann"}, New Object() {Nothing, "Bob"})
         AddRows(tbl._parent, "Orders", New Object() {Nothing, 1})
         Dim customers As New DataTable
         qadl.DataTableFill(customers, "SELECT * FROM [Customers]")
         customers.Rows(0).Delete()
         customers.Rows(1).Delete()
-        qadl.DataTableUpdate(customers, "SELECT * FROM [Customers]")
-        Assert.Equal("The record cannot be deleted or changed because table 'Orders' includes related records.", customers.GetErrors()(0).RowError)
-        Assert.Single(customers.GetErrors())
+        Assert.False(qadl.DataTableUpdate(customers, "SELECT * FROM [Customers]"))
+        Assert.Equal("The record cannot be deleted or changed because table 'Orders' includes related records.", qadl.ErrorMessage)
+        Assert.Equal(qadl.ErrorMessage, customers.GetErrors().Single().RowError)
         customers = New DataTable
         qadl.DataTableFill(customers, "SELECT * FROM [Customers]")
         Assert.Equal("Ann", customers.Rows.Cast(Of DataRow).Single()("Name"))
