@@ -7,6 +7,9 @@ using MelraRex;
 using TeldeVik;
 using Xunit;
 
+// The core keeps one current project, which each new project replaces: tests run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace teldeVik.Tests
 {
 	public class ModelsRepositoryTests
