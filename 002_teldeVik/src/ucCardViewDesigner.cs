@@ -82,8 +82,8 @@ namespace TeldeVik
 
 		/// <summary>
 		/// Shows the card settings of tbl. A table that has fewer than four list fields gets
-		/// default choices (the first image field, then the first other fields in order; Image
-		/// unticked when the table has no image field), which are written into the table at once.
+		/// default choices (the first image field, then the first other fields in order; a part
+		/// that no field fills starts unticked), which are written into the table at once.
 		/// </summary>
 		public void init(clsTable tbl)
 		{
@@ -135,7 +135,7 @@ namespace TeldeVik
 				combos[i].SelectedIndex = Math.Max(0, combos[i].Items.IndexOf(name ?? ""));
 			}
 
-			chkImage.Checked = _tbl.ViewImage && !(defaults && cboImage.Items.Count == 1);
+			chkImage.Checked = _tbl.ViewImage && !(defaults && cboImage.SelectedIndex == 0);
 			chkTitle.Checked = _tbl.ViewTitle && !(defaults && cboTitle.SelectedIndex == 0);
 			chkSubTitle.Checked = _tbl.ViewSubTitle && !(defaults && cboSubTitle.SelectedIndex == 0);
 			chkDescription.Checked = _tbl.ViewDescription && !(defaults && cboDescription.SelectedIndex == 0);

@@ -182,18 +182,20 @@ Namespace Global.System.Data.OleDb
             Dim fk As String = Name(add.Groups(2).Value)
             Dim child As String = Quote(Name(add.Groups(1).Value)), childKey As String = Quote(Name(add.Groups(3).Value))
             Dim parent As String = Quote(Name(add.Groups(4).Value)), parentKey As String = Quote(Name(add.Groups(5).Value))
-            Dim related As String = String.Format(RelatedRecords, Name(add.Groups(1).Value)).Replace("'", "''")
-            Dim required As String = String.Format(RecordRequired, Name(add.Groups(4).Value)).Replace("'", "''")
+            Dim related As String = String.Format(RelatedRecords, Name(add.Groups(1).Value))
+            Dim required As String = String.Format(RecordRequired, Name(add.Groups(4).Value))
             Dim hasChildren As String = "EXISTS (SELECT 1 FROM " & child & " WHERE " & childKey & " = OLD." & parentKey & ")"
             Dim noParent As String = "NEW." & childKey & " IS NOT NULL AND NOT EXISTS (SELECT 1 FROM " & parent & " WHERE " & parentKey & " = NEW." & childKey & ")"
-            Return "CREATE TRIGGER " & Quote(fk & "#delete") & " BEFORE DELETE ON " & parent & " WHEN " & hasChildren & _
-                " BEGIN SELECT RAISE(ABORT, '" & related & "'); END; " & _
-                "CREATE TRIGGER " & Quote(fk & "#update") & " BEFORE UPDATE OF " & parentKey & " ON " & parent & " WHEN NEW." & parentKey & " IS NOT OLD." & parentKey & " AND " & hasChildren & _
-                " BEGIN SELECT RAISE(ABORT, '" & related & "'); END; " & _
-                "CREATE TRIGGER " & Quote(fk & "#insert") & " BEFORE INSERT ON " & child & " WHEN " & noParent & _
-                " BEGIN SELECT RAISE(ABORT, '" & required & "'); END; " & _
-                "CREATE TRIGGER " & Quote(fk & "#change") & " BEFORE UPDATE OF " & childKey & " ON " & child & " WHEN " & noParent & _
-                " BEGIN SELECT RAISE(ABORT, '" & required & "'); END"
+            Return Trigger(fk & "#delete", "DELETE", parent, hasChildren, related) & _
+                Trigger(fk & "#update", "UPDATE OF " & parentKey, parent, "NEW." & parentKey & " IS NOT OLD." & parentKey & " AND " & hasChildren, related) & _
+                Trigger(fk & "#insert", "INSERT", child, noParent, required) & _
+                Trigger(fk & "#change", "UPDATE OF " & childKey, child, noParent, required)
+        End Function
+
+        ''' <summary>A trigger that refuses the change, with message, when condition holds.</summary>
+        Private Shared Function Trigger(ByVal name As String, ByVal change As String, ByVal table As String, ByVal condition As String, ByVal message As String) As String
+            Return "CREATE TRIGGER " & Quote(name) & " BEFORE " & change & " ON " & table & " WHEN " & condition & _
+                " BEGIN SELECT RAISE(ABORT, '" & message.Replace("'", "''") & "'); END; "
         End Function
 
         Private Shared Function DropTriggers(ByVal fk As String) As String
@@ -212,7 +214,8 @@ Namespace Global.System.Data.OleDb
         ''' </summary>
         Public Shared Function RefusalMessage(ByVal cn As OleDbConnection, ByVal cmd As SqliteCommand, ByVal ex As SqliteException) As String
             Dim detail As String = ex.Message.Substring(ex.Message.LastIndexOf(vbLf) + 1).Trim()
-            If detail.EndsWith("includes related records.") OrElse detail.StartsWith("You cannot add or change a record") Then Return detail
+            ' A trigger's message is Jet's already.
+            If detail.StartsWith(RelatedRecords.Split("'"c)(0)) OrElse detail.StartsWith(RecordRequired.Split("'"c)(0)) Then Return detail
             Dim target As Match = TargetTable.Match(cmd.CommandText)
             If detail <> "FOREIGN KEY constraint failed" OrElse Not target.Success Then Return ex.Message
             Dim orphans As New List(Of Object())
