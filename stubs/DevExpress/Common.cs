@@ -134,8 +134,10 @@ namespace DevExpress.XtraEditors.Controls
 
     public class ImageListBoxItem
     {
-        public ImageListBoxItem(object value, int imageIndex) { Value = value; ImageIndex = imageIndex; }
-        public object Value { get; set; }
+        object value;
+        internal Action Changed;
+        public ImageListBoxItem(object value, int imageIndex) { this.value = value; ImageIndex = imageIndex; }
+        public object Value { get { return value; } set { this.value = value; if (Changed != null) Changed(); } }
         public int ImageIndex { get; set; }
         public override string ToString() { return Value == null ? "" : Value.ToString(); }
     }

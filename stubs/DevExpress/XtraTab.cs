@@ -91,6 +91,7 @@ namespace DevExpress.XtraEditors
             if (e.Index < 0 || e.Index >= base.Items.Count) return;
             object item = base.Items[e.Index];
             var ii = item as ImageListBoxItem;
+            if (ii != null) ii.Changed = Invalidate; // a drawn item redraws the list when its Value changes
             int x = e.Bounds.X + 2;
             if (imageList != null)
             {
