@@ -158,7 +158,8 @@ namespace TeldeVik
 			modelsRepository.AppendChild(modelsRepositoryItems);
 			foreach (ModelsRepositoryItem m in _modRepItemCol)
 			{
-				m.Save(doc, modelsRepositoryItems);
+				if (m.Exists)
+					m.Save(doc, modelsRepositoryItems);
 			}
 			doc.Save(System.Windows.Forms.Application.StartupPath + _modelsRelPath + _modelsRepositoryFileName + ".xml");
 		}
@@ -168,6 +169,8 @@ namespace TeldeVik
 		{
 			System.IO.DirectoryInfo d = new System.IO.DirectoryInfo(Application.StartupPath + _modelsRelPath);
 			System.IO.FileInfo[] f = d.GetFiles("*." + _fileExtension);
+			foreach (ModelsRepositoryItem m in _modRepItemCol)
+				m.Exists = false;
                         foreach (System.IO.FileInfo fi in f) 
 			{
 				// Entries are matched by bare file name with a case-sensitive compare, so a
@@ -199,6 +202,11 @@ namespace TeldeVik
 					else
                                         	_modified = true;
 				}
+			}
+			foreach (ModelsRepositoryItem m in _modRepItemCol)
+			{
+				if (!m.Exists)
+					_modified = true;
 			}
 		}
 
@@ -246,7 +254,7 @@ namespace TeldeVik
 			// Add data rows in table
 			foreach (ModelsRepositoryItem m in _modRepItemCol)
 			{
-				if (DW_GetText(m.Category) ==cat || cat == all)
+				if (m.Exists && (DW_GetText(m.Category) ==cat || cat == all))
 				{
 					dr = dt.NewRow();
 					dr[1] = m.Title;
@@ -258,13 +266,15 @@ namespace TeldeVik
 						//Load the Picture file into FileStream object
 						System.IO.FileInfo fi = new System.IO.FileInfo(Application.StartupPath + _modelsRelPath + (m.Name).Replace(".qap", ".png"));
 						long imageFileLength = fi.Length;
-						System.IO.FileStream fs = new System.IO.FileStream(Application.StartupPath + _modelsRelPath + (m.Name).Replace(".qap", ".png"), System.IO.FileMode.Open, System.IO.FileAccess.Read);
-						System.IO.BinaryReader br = new System.IO.BinaryReader(fs);
-						//Byte array to hold the Image data
-						byte[] imgbyte = br.ReadBytes(Convert.ToInt32(imageFileLength));
+						using (System.IO.FileStream fs = new System.IO.FileStream(Application.StartupPath + _modelsRelPath + (m.Name).Replace(".qap", ".png"), System.IO.FileMode.Open, System.IO.FileAccess.Read))
+						using (System.IO.BinaryReader br = new System.IO.BinaryReader(fs))
+						{
+							//Byte array to hold the Image data
+							byte[] imgbyte = br.ReadBytes(Convert.ToInt32(imageFileLength));
 
-						//Assign the image data to the DataRow
-						dr[0] = imgbyte;
+							//Assign the image data to the DataRow
+							dr[0] = imgbyte;
+						}
 					}
 					catch{}
 

@@ -39,11 +39,16 @@ namespace teldeVik.Tests
 			ModelsRepository repository = new ModelsRepository();
 			repository.ModelsRelPath = "/" + new Uri(Application.StartupPath + "/").MakeRelativeUri(new Uri(models + "/")).ToString();
 
+			// A model whose file is deleted between the two views is neither listed nor indexed again.
+			string gone = Path.Combine(models, "Gone.qap");
+			File.Copy(Path.Combine(models, "Contacts.qap"), gone, true);
+
 			// Twice: the second View clears the models the first one loaded.
 			for (int i = 0; i < 2; i++)
 			{
 				SelectFirstModelWhenShown();
 				repository.View();
+				File.Delete(gone);
 				Assert.EndsWith("Contacts.qap", repository.modelFullName.Replace('\\', '/'));
 			}
 
@@ -54,6 +59,7 @@ namespace teldeVik.Tests
 			Assert.NotNull(dt.Rows[0]["Image"] as byte[]);
 			Assert.Equal(1, repository.CreateDataTable(repository.DW_GetText("HomeAndPersonal")).Rows.Count);
 			Assert.Equal(0, repository.CreateDataTable(repository.DW_GetText("Professional")).Rows.Count);
+			Assert.DoesNotContain("Gone.qap", File.ReadAllText(Path.Combine(models, "modelsLibray.xml")));
 		}
 	}
 
