@@ -373,6 +373,7 @@ namespace TeldeVik
                 _image._image = CreateImage(16);
 
             InitItem(_image, false);
+            _title._font = parent.TitleFont;
             InitItem(_title, true);
             InitItem(_subtitle, true);
             InitItem(_description, true);
@@ -726,7 +727,7 @@ namespace TeldeVik
             sf.Alignment = (StringAlignment)_title._hAlign;
             if (_title._view)
             {
-                g.DrawString(_title._text, parent.TitleFont, tbrush, new Rectangle(_title._location, _title._size), sf);
+                g.DrawString(_title._text, _title._font, tbrush, new Rectangle(_title._location, _title._size), sf);
             }
             tbrush.Dispose();
             tbrush = new SolidBrush(Color.Black);
