@@ -98,10 +98,9 @@ namespace TeldeVik
         #region private methods
         private int GetColumnWidth(RulerColumn item)
         {
-            // Converts a pixel width back to percent of _realWidth; zero when _realWidth is 0, and
-            // it divides by _realWidth, so a ruler narrower than the padding plus 100 pixels
-            // leaves it 0 and divides by zero.
-            return  (item.Width * 100) / _realWidth ;
+            // Converts a pixel width back to percent of _realWidth; zero when _realWidth is 0,
+            // which a ruler narrower than the padding plus 100 pixels leaves it.
+            return _realWidth == 0 ? 0 : (item.Width * 100) / _realWidth ;
         }
         private int SetLastColumnWidth()
         {
@@ -194,7 +193,7 @@ namespace TeldeVik
                     // Each column is rescaled through its percent of the old width before
                     // _realWidth is updated; reordering these would rescale against the new width
                     // and leave columns unchanged.
-                    px = col.Width * 100 / _realWidth;
+                    px = GetColumnWidth(col);
                     px = px * realWidth / 100;
                     col.AdjustColumn(left, px);
                     left += px;
