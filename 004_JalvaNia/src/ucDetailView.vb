@@ -522,7 +522,7 @@ Public Class ucDetailView
     Public Function CommitData() As Boolean
 
         With _ParentTable
-            If Not .HavePrimaryKeyColumn Then   'Issue 000084 : Display message and exit if table have no primary key column
+            If Not .HavePrimaryKeyColumn Then   'Display message and exit if table have no primary key column
                 XtraMessageBox.Show(Me, common.DW_GetText("NoPkKey"), common.DW_GetText("Advertising"), _
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 ' Leaves with the default False and sends nothing.
