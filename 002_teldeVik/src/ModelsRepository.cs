@@ -169,8 +169,6 @@ namespace TeldeVik
 		{
 			System.IO.DirectoryInfo d = new System.IO.DirectoryInfo(Application.StartupPath + _modelsRelPath);
 			System.IO.FileInfo[] f = d.GetFiles("*." + _fileExtension);
-			foreach (ModelsRepositoryItem m in _modRepItemCol)
-				m.Exists = false;
                         foreach (System.IO.FileInfo fi in f) 
 			{
 				// Entries are matched by bare file name with a case-sensitive compare, so a
