@@ -46,7 +46,7 @@ Public Class QAToolStripRenderer
         Dim ts As ToolStrip = e.ToolStrip
         Dim tb As ToolStripButton = CType(e.Item, ToolStripButton)
 
-        If e.Item.Selected Then
+        If e.Item.Selected AndAlso e.Item.Image IsNot Nothing Then
             ' The box starts 3 px above the image and ends 1 px below it. Example: item height 25
             ' and image height 16 give y = CInt(1.5) = 2 and a height of 20.
             Dim rec As Rectangle = New Rectangle(0, CInt((e.Item.Height - e.Item.Image.Size.Height) / 2 - 3), _
@@ -58,7 +58,9 @@ Public Class QAToolStripRenderer
             e.Graphics.FillRectangle(b, rec)
             b.Dispose()
             Dim bb As Brush = New SolidBrush(Me.itemBorderColor)
-            g.DrawRectangle(New Pen(bb), rec)
+            Using p As New Pen(bb)
+                g.DrawRectangle(p, rec)
+            End Using
             bb.Dispose()
 
         End If
