@@ -43,11 +43,16 @@ Public Class clsButton
 
     Public Property LeftImage() As Image
         Get
+            If _LeftImage Is Nothing Then Return Nothing
             Return _LeftImage.Image
         End Get
         Set(ByVal Value As Image)
             ' The width read after AutoSize drives layout in CreateControl. Nothing sets it to 0,
             ' so that side is not positioned there.
+            If Not _LeftImage Is Nothing Then
+                Controls.Remove(_LeftImage)
+                _LeftImage = Nothing
+            End If
             If Not Value Is Nothing Then
                 _LeftImage = New PictureBox
                 _LeftImage.Image = Value
@@ -63,9 +68,14 @@ Public Class clsButton
 
     Public Property RightImage() As Image
         Get
+            If _RightImage Is Nothing Then Return Nothing
             Return _RightImage.Image
         End Get
         Set(ByVal Value As Image)
+            If Not _RightImage Is Nothing Then
+                Controls.Remove(_RightImage)
+                _RightImage = Nothing
+            End If
             If Not Value Is Nothing Then
                 _RightImage = New PictureBox
                 _RightImage.Image = Value
@@ -81,9 +91,14 @@ Public Class clsButton
 
     Public Property MiddleImage() As Image
         Get
+            If _MiddleImage Is Nothing Then Return Nothing
             Return _MiddleImage.Image
         End Get
         Set(ByVal Value As Image)
+            If Not _MiddleImage Is Nothing Then
+                Controls.Remove(_MiddleImage)
+                _MiddleImage = Nothing
+            End If
             If Not Value Is Nothing Then
                 _MiddleImage = New PictureBox
                 _MiddleImage.Image = Value
@@ -161,7 +176,7 @@ Public Class clsButton
         ' becomes 6.
         If _MiddleImageW <> 0 Then _MiddleImage.Location = New Point(_LeftImageW + 10, (_Panel.Height - _MiddleImage.Height) / 2)
 
-        _Label.Location = New Point(_LeftImageW, _TopPadding)
+        _Label.Location = New Point(_LeftImageW + _LeftPadding, _TopPadding)
         _Label.BackColor = Color.Transparent
         ' Spans the gap between the side images, e.g. 200 - 20 - 30 = 150.
         _Label.Width = _Panel.Width - _LeftImageW - _RightImageW
