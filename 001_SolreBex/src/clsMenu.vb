@@ -177,7 +177,9 @@ Public Class clsMenu
         Dim lp As Integer = 0
         Dim img As Image
         '--------- Create The Menu Background ------------
-        img = New Bitmap(_ItemWidth, _ItemHeight, Graphics.FromImage(mim))
+        Using mg As Graphics = Graphics.FromImage(mim)
+            img = New Bitmap(_ItemWidth, _ItemHeight, mg)
+        End Using
         hdc = Graphics.FromImage(img)
         ' The middle image must have a non-zero width, or lp never grows and the loop never ends.
         ' With width 100 and a 30 px tile, tiles land at 0, 30, 60, 90, and the loop stops at lp =
@@ -191,6 +193,7 @@ Public Class clsMenu
         hdc.DrawImage(lim, 0, 0)
         '-------- Add Right Panel -----------
         hdc.DrawImage(rim, _ItemWidth - rim.Width, 0)
+        hdc.Dispose()
         Return img
     End Function
 
@@ -256,7 +259,7 @@ Public Class clsMenu
         _MoreRightButton = New dwButton
         Controls.Add(_MoreRightButton)
         AddHandler _MoreRightButton.MenuItemClick, AddressOf Right_click
-        _MoreRightButton.Name = "LeftMoreButton"
+        _MoreRightButton.Name = "RightMoreButton"
         _MoreRightButton._parent = Me
         _MoreRightButton.iml = imlrh
         _MoreRightButton.lbl.Text = ""
@@ -350,7 +353,7 @@ Public Class clsMenu
     Private Sub AdjustFirstpanelIndex()
         ' Pulls the window back so it ends at the last tab. With 10 tabs and 4 visible, a first
         ' index of 8 becomes 6. Short lists then clamp to 0.
-        If _FirstPanelIndex + _VisibleTabCount - 1 > MenuPanelCount Then _FirstPanelIndex = MenuPanelCount - _VisibleTabCount
+        If _FirstPanelIndex + _VisibleTabCount - 1 > MenuPanelCount - 1 Then _FirstPanelIndex = MenuPanelCount - _VisibleTabCount
         If _FirstPanelIndex < 0 Then _FirstPanelIndex = 0
     End Sub
 
