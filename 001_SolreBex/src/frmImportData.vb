@@ -152,8 +152,12 @@ Public Class frmImportData
 
             ' Selecting under InProcess keeps the handler from loading the fields; they are loaded
             ' once, just below.
-            cbTablesSource.SelectedIndex = defIndex
-            idi.SourceTableName = arTables(defIndex)
+            If cbTablesSource.Properties.Items.Count > 0 Then
+                cbTablesSource.SelectedIndex = defIndex
+                idi.SourceTableName = CStr(cbTablesSource.Properties.Items(defIndex))
+            Else
+                idi.SourceTableName = String.Empty
+            End If
         Else
             idi.SourceTableName = String.Empty
         End If
@@ -182,7 +186,8 @@ Public Class frmImportData
 
     End Function
     Private Sub ClearFieldsParameters()
-        For Each sdcfield As Control In XtraScrollableControl1.Controls
+        For i As Integer = XtraScrollableControl1.Controls.Count - 1 To 0 Step -1
+            Dim sdcfield As Control = XtraScrollableControl1.Controls(i)
             sdcfield.Dispose()
             sdcfield = Nothing
         Next
