@@ -128,7 +128,7 @@ Public Class frmReportMgr
         Try
             mydoc.Load(path)
         Catch ex As Exception
-
+            Exit Sub
         End Try
         elem = mydoc.DocumentElement
         nod = elem.FirstChild 'project
