@@ -27,7 +27,11 @@ Public Class ucDateField
         ComboBox1.Properties.Items.Add("<>")
         ' Item order is fixed: Save maps by index, and SetControlsSize treats index 4 as Between.
         ComboBox1.Properties.Items.Add(DW_GetText("Between"))
-        ComboBox1.SelectedItem = _FilterField.OperSymbol
+        If _FilterField.OperSymbol = "Between" Then
+            ComboBox1.SelectedIndex = 4
+        Else
+            ComboBox1.SelectedItem = _FilterField.OperSymbol
+        End If
         CheckBox1.Checked = _FilterField.Selected
         ' Called directly because the selection may not change here, so SelectedIndexChanged may
         ' not fire.
@@ -36,10 +40,10 @@ Public Class ucDateField
     End Sub
 
     ''' <summary>
-    ''' Reads text in the form DateToString writes. The parts split on "/" are matched to the
-    ''' current short date pattern, so dd/MM/yyyy takes day from part 0, month from part 1 and year
-    ''' from part 2. Only yyyy, MM and dd are recognised; any other form leaves a part at 0 and New
-    ''' Date throws.
+    ''' Reads text in the form DateToString writes. The parts split on the date separators are matched
+    ''' to the current short date pattern, so dd/MM/yyyy takes day from part 0, month from part 1 and
+    ''' year from part 2. Parts are recognised by their first letter (y, M or d); any other form leaves
+    ''' a part at 0 and New Date throws.
     ''' </summary>
     Public Function StringToDate(ByVal sdate As String) As Date
 
@@ -48,19 +52,20 @@ Public Class ucDateField
             Exit Function
         End If
         Dim mFmt As DateTimeFormatInfo = DateTimeFormatInfo.CurrentInfo
-        Dim myDate() As String = sdate.Split("/")
-        Dim myPattern() As String = mFmt.ShortDatePattern.Split("/")
+        Dim mSeps() As Char = (mFmt.DateSeparator & "/.- ").ToCharArray()
+        Dim myDate() As String = sdate.Split(mSeps, StringSplitOptions.RemoveEmptyEntries)
+        Dim myPattern() As String = mFmt.ShortDatePattern.Split(mSeps, StringSplitOptions.RemoveEmptyEntries)
         Dim myDay As String
         Dim myMonth As String
         Dim myYear As String
 
         For i As Integer = 0 To 2
-            Select Case myPattern(i)
-                Case "yyyy"
+            Select Case myPattern(i).Substring(0, 1)
+                Case "y"
                     myYear = myDate(i)
-                Case "MM"
+                Case "M"
                     myMonth = myDate(i)
-                Case "dd"
+                Case "d"
                     myDay = myDate(i)
             End Select
         Next
