@@ -34,7 +34,7 @@ Public Class ucDetailView
     Public _Mode As String = "master"
 
     Private _DataItemIndex As Integer
-    Private _DefaultMode As Integer
+    Private _DefaultMode As String
     Private _GenerateNavButtons As Boolean
     Private _UpdateCommand As String
     Private _InsertCommand As String
@@ -396,6 +396,7 @@ Public Class ucDetailView
             bf._viewmode = LCase(_CurrentMode)
             bf.CreateControl(_CurrentMode)
 
+            RemoveHandler bf.DesignMode_CtlClicked, AddressOf DesignMode_BFClicked
             AddHandler bf.DesignMode_CtlClicked, AddressOf DesignMode_BFClicked
 
         Next
@@ -632,7 +633,7 @@ Public Class ucDetailView
         Me._parentProject.ds.GetChildRelatedTables(_ParentTable.TableName, Me._parentProject.Tables, parenttbls)
         ' Flags lookups to reload so they show the saved values. Any lookup field in any project
         ' table that reads from this table, directly or through one of its LBFields, is flagged.
-        ' So is the first search field of each table that points at this table.
+        ' So is every search field of each table that points at this table.
         For Each tbl In _parentProject.Tables
             If Not tbl Is Nothing Then
                 For Each ofld In tbl.Fields
@@ -663,8 +664,6 @@ Public Class ucDetailView
                         If s = _ParentTable.TableName Then
                             fld.MustRefresh = True
 
-                            Exit For
-
                         End If
                     End If
                 Next
@@ -672,6 +671,7 @@ Public Class ucDetailView
         Next
         ' Raised last, after the refresh flags are set.
         RaiseEvent Nav()
+        Return True
 
     End Function
 
@@ -1744,8 +1744,8 @@ Public Class ucDetailView
         _DataSource.Dispose()
         _BindingNavigator.Dispose()
 
-        For Each ctl In Me.Controls
-
+        For ctr As Integer = Me.Controls.Count - 1 To 0 Step -1
+            ctl = Me.Controls(ctr)
             ctl.Dispose()
         Next
         Me.Controls.Clear()
@@ -1803,7 +1803,7 @@ Public Class ucDetailView
                     fld.FieldFamilyType = "String"
 
                 Else
-                    dr.Item(thisbf.DataField) = _dt.Rows(Me.DataSource.Position).Item(thisbf.DataField)
+                    If _dtForm.Columns.Contains(thisbf.DataField) Then dr.Item(thisbf.DataField) = _dt.Rows(Me.DataSource.Position).Item(thisbf.DataField)
                     fld.FieldFamilyType = ""
                 End If
 
@@ -1891,6 +1891,8 @@ Public Class ucDetailView
 
                 fld.SetYLocation(SameRowFields.fld3.ControlRect.Location.Y)
 
+                ColHeightIncrement(fld)
+
                 Exit Sub
             End If
 
@@ -1960,7 +1962,6 @@ coloffset:
             Exit Sub
         End If
 
-        _SelectedField.StartCol = _SelectedField.StartCol - 1
         RecalcDrawOrder()
         _SelectedField.SetXLocation()
         SetHeight()
