@@ -92,12 +92,15 @@ Public Class ucList
     Private Sub DataGridView1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
         If e.ColumnIndex = 0 Then
             ' Column 0 works as a toggle: 0 becomes 1 and any other value becomes 0.
-            Dim isZero As Boolean = Me.DataGridView1.CurrentCell.Value = 0
+            If e.RowIndex = -1 Then
+                Exit Sub
+            End If
+            Dim isZero As Boolean = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value = 0
 
             If isZero Then
-                Me.DataGridView1.CurrentCell.Value = 1
+                Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value = 1
             Else
-                Me.DataGridView1.CurrentCell.Value = 0
+                Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value = 0
             End If
         ElseIf e.ColumnIndex = 1 Then
             ' Header clicks in column 1 are handled as Add in CellMouseClick, so they are ignored
