@@ -314,7 +314,7 @@ Public Class ucListView
             defcellStyle.Font = GetCtlFont(_SkinId, "ListView.List.DefaultCell.Font.Family", "ListView.List.DefaultCell.Font.size", "ListView.List.DefaultCell.Font.Style")
             ucList1.DataGridView1.DefaultCellStyle = defcellStyle
 
-            ucList1.DataGridView1.AlternatingRowsDefaultCellStyle = defcellStyle
+            ucList1.DataGridView1.AlternatingRowsDefaultCellStyle = bcellStyle
         End If
         SetChildrenLocation()
     End Sub
