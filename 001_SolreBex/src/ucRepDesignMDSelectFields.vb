@@ -6,6 +6,7 @@ Public Class ucRepDesignMDSelectFields
         Me.SuspendLayout()
 
         _project = _prj
+        uParams = ucParams
 
         UcReportImage1.Init(ucParams)
 
