@@ -23,6 +23,7 @@ Public Class ucReportField
     Public _type As String
     Private params As clsucSelectionParams
     Public viewlabel1 As Boolean = True
+    Private _settingAgregat As Boolean = False
 
     Sub New()
         InitializeComponent()
@@ -113,7 +114,7 @@ Public Class ucReportField
         populate()
         If (ListBox1.Items.Count <> 0) Then
             ListBox1.SelectedIndex = 0
-            SetHeaderFieldTextBox(_content(1))
+            SetHeaderFieldTextBox(_content(If(params.OneElementInFieldsLB, params.OneElementIndex, 0) + 1))
         End If
 
     End Sub
@@ -161,7 +162,7 @@ Public Class ucReportField
 
     ''' <summary>
     ''' Setting ComboBox1.SelectedIndex or CheckBox1.Checked raises handlers that write back to the
-    ''' field at ListBox1.SelectedIndex. Select the row before calling this.
+    ''' shown field (the selected row, or OneElementIndex in one-element mode). Select the row first.
     ''' </summary>
     Private Sub SetHeaderFieldTextBox(ByRef field As clsField)
         If Not field Is Nothing Then
@@ -314,6 +315,10 @@ Public Class ucReportField
             ComboBox1.SelectedIndex = 2
         ElseIf tmp = "average" Then
             ComboBox1.SelectedIndex = 3
+        ElseIf tmp = "count" Then
+            _settingAgregat = True
+            ComboBox1.SelectedIndex = 0
+            _settingAgregat = False
         Else : ComboBox1.SelectedIndex = 0
         End If
 
@@ -337,7 +342,8 @@ Public Class ucReportField
         ' collection may not match yet.
         If _content.Count = 0 Or (ListBox1.SelectedIndex + 1) > _content.Count Then Exit Sub
         If ListBox1.SelectedIndex = -1 Then Exit Sub
-        fld = _content(ListBox1.SelectedIndex + 1)
+        If _settingAgregat Then Exit Sub
+        fld = _content(If(params.OneElementInFieldsLB And _content.Count > params.OneElementIndex, params.OneElementIndex, ListBox1.SelectedIndex) + 1)
 
         If Not params.AgregatListBoxType Then
 
@@ -369,7 +375,7 @@ Public Class ucReportField
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If ListBox1.SelectedIndex = -1 Then Exit Sub
-        Dim fld As clsField = _content(ListBox1.SelectedIndex + 1)
+        Dim fld As clsField = _content(If(params.OneElementInFieldsLB And _content.Count > params.OneElementIndex, params.OneElementIndex, ListBox1.SelectedIndex) + 1)
         fld.ExtendedProperty = CheckBox1.Checked
     End Sub
 

@@ -85,6 +85,52 @@ Public Class ReportAndImportTests
     End Sub
 
     ''' <summary>
+    ''' A crosstab opened twice from the manager, as the program keeps its wizard: its row group's
+    ''' page and its column group's page each show their own group's header.
+    ''' </summary>
+    <Fact>
+    Public Sub EditingACrosstabShowsEachGroupOnItsOwnPage()
+        WithShop(0,
+            Sub(prj)
+                Dim sales As clsReportItem = AddReport(prj, "Sales", "crosstab report")
+                sales.GroupByItems.Add(Field("Customers", "City"))
+                sales.GroupByItems.Add(Field("Customers", "Name"))
+            End Sub,
+            Sub(main)
+                Dim headers As New List(Of String)
+                WithEveryDialog(
+                    Sub(f)
+                        If TypeOf f Is frmReportMgr Then
+                            Dim mgr As frmReportMgr = CType(f, frmReportMgr)
+                            Later(f, Sub()
+                                         mgr.SetselectedRow(0)
+                                         mgr.Edit.PerformClick()
+                                         mgr.Edit.PerformClick()
+                                         mgr.Close.PerformClick()
+                                     End Sub)
+                        ElseIf TypeOf f Is frmReportDesign Then
+                            Dim d As frmReportDesign = CType(f, frmReportDesign)
+                            Later(f, Sub()
+                                         d.btnNext.PerformClick()
+                                         Dim page As ucRepDesignMDSelectFields = FindControl(Of ucRepDesignMDSelectFields)(d, "pnlMDFields")
+                                         headers.Add(page.UcReportField1.TextBox1.Text)
+                                         d.btnNext.PerformClick()
+                                         headers.Add(page.UcReportField1.TextBox1.Text)
+                                         ' As a click on a button of the wizard does, the header box loses the focus.
+                                         d.btnPrevious.Focus()
+                                         headers.Add(CType(d.rptitem.GroupByItems(2), clsField).FieldHeader)
+                                         d.Close()
+                                     End Sub)
+                        End If
+                    End Sub,
+                    Sub() main.ReportsButton.PerformClick())
+
+                ' Leaving the column group's header box keeps that group's own header.
+                Assert.Equal("City,Name,Name,City,Name,Name", String.Join(",", headers))
+            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' A list report saved with no column fails its check: the error list shows it and no report
     ''' is made. A detail report filtered on Lyon makes a page per customer of Lyon, which the
     ''' viewer pages through and zooms.
