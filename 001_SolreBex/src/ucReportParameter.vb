@@ -207,25 +207,33 @@ Public Class ucReportParameter
         If System.IO.File.Exists(tFolder & tFileName) Then
             ' A missing file leaves the previous thumbnail in place. Image.FromFile keeps the file
             ' locked while the image is alive.
+            Dim tOld As Image = Panel6.Image
             Panel6.Image = Image.FromFile(tFolder & tFileName)
+            If tOld IsNot Nothing Then tOld.Dispose()
         End If
 
         ' Blue
         tFileName = "rpt_" & tReportTypeInitials & "_Blue.jpg"
         If System.IO.File.Exists(tFolder & tFileName) Then
+            Dim tOld As Image = Panel8.Image
             Panel8.Image = Image.FromFile(tFolder & tFileName)
+            If tOld IsNot Nothing Then tOld.Dispose()
         End If
 
         ' Classic
         tFileName = "rpt_" & tReportTypeInitials & "_Classic.jpg"
         If System.IO.File.Exists(tFolder & tFileName) Then
+            Dim tOld As Image = Panel5.Image
             Panel5.Image = Image.FromFile(tFolder & tFileName)
+            If tOld IsNot Nothing Then tOld.Dispose()
         End If
 
         ' YellowBlack
         tFileName = "rpt_" & tReportTypeInitials & "_YellowBlack.jpg"
         If System.IO.File.Exists(tFolder & tFileName) Then
+            Dim tOld As Image = Panel7.Image
             Panel7.Image = Image.FromFile(tFolder & tFileName)
+            If tOld IsNot Nothing Then tOld.Dispose()
         End If
 
     End Sub
