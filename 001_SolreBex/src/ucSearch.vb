@@ -218,6 +218,7 @@ Public Class ucSearch
         For i As Integer = 1 To uu
             ctl = XtraScrollableControl1.Controls(Me.GroupControl1.Controls.Count - 1)
             XtraScrollableControl1.Controls.Remove(ctl)
+            ctl.Dispose()
             ctl = Nothing
         Next
     End Sub
