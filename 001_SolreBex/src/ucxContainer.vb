@@ -768,16 +768,16 @@ Public Class ucxContainer
             Dim pos As Integer = _container._ucFormView.DataSource.Position
             Dim row As DataRow
 
-            ' If the parent's position has no row, the method stops; link filters already added
-            ' remain.
+            ' If the parent's position has no row, the link filter still applies with an empty
+            ' value.
             Try
                 row = _container._dt.Rows(pos)
             Catch ex As Exception
-                Exit Sub
+                row = Nothing
             End Try
 
-            ' A null parent value becomes an empty filter value.
-            If LCase(row(otmp.FieldHeader).GetType.Name) = "dbnull" Then
+            ' A missing row or a null parent value becomes an empty filter value.
+            If row Is Nothing OrElse LCase(row(otmp.FieldHeader).GetType.Name) = "dbnull" Then
                 otmp.Agregat = ""
             Else
                 otmp.Agregat = row(otmp.FieldHeader).ToString
