@@ -399,6 +399,8 @@ Public Class BoundField
                     _HeaderPosition = ab.Value
                 Case "HeaderAlign"
                     _HeaderAlign = ab.Value
+                Case "FieldPosition"
+                    _FieldPosition = ab.Value
                 Case "HeaderText"
                     _HeaderText = ab.Value
                 Case "DataField"
@@ -780,6 +782,7 @@ Public Class BoundField
         _LabelControl = lbl
 
         If ViewMode = "customise" Then
+            RemoveHandler lbl.Click, AddressOf DesignMode_Click
             AddHandler lbl.Click, AddressOf DesignMode_Click
             lbl.Cursor = Cursors.Hand
             lbl.ReadOnly = True
@@ -908,11 +911,11 @@ Public Class BoundField
             Dim ctl As ucLinkViewControl = CType(Control, ucLinkViewControl)
             If ctl.LinkLabel1.PreferredWidth > ctl.Width Then
 
-                ' Counts how many lines the link text needs at the current width. Converting the
-                ' Double to Integer rounds half to even, and the check below adds a line when the
-                ' result is not exact: width 100 and preferred width 250 give 2.5, which rounds to
-                ' 2, and 200 <> 250 makes it 3, so the height is 3 × PreferredHeight.
-                Dim i As Integer = ctl.LinkLabel1.PreferredWidth / ctl.Width
+                ' Counts how many lines the link text needs at the current width. Integer
+                ' division drops the fraction, and the check below adds a line when the
+                ' result is not exact: width 100 and preferred width 250 give 2, and
+                ' 200 <> 250 makes it 3, so the height is 3 × PreferredHeight.
+                Dim i As Integer = ctl.LinkLabel1.PreferredWidth \ ctl.Width
 
                 If ctl.Width * i <> ctl.LinkLabel1.PreferredWidth Then
                     i = i + 1
@@ -1276,6 +1279,9 @@ Public Class BoundField
         nobf._ColCount = _ColCount
 
         nobf._DrawOrder = _DrawOrder
+        nobf._DrawTopPadding = _DrawTopPadding
+        nobf._FieldPosition = _FieldPosition
+        nobf._DefaultValue = _DefaultValue
         nobf._Size = _Size
         nobf._Height = _Height
         nobf._ReadOnly = _ReadOnly
@@ -1318,7 +1324,10 @@ Public Class BoundField
             If ab.TableName = tbl.TableName Then
 
                 cb = tbl.GetBoundField(ab.FieldName)
-                If cb Is Nothing Then Return ""
+                If cb Is Nothing Then
+                    _ResolutionInProcess = False
+                    Return ""
+                End If
 
                 If cb.IsComputed Then
                     _ResolvedExp = _ResolvedExp.Replace(tbl.TableName + "." + cb.DataField, cb.GetExpression(tbl))
@@ -1363,7 +1372,7 @@ Public Class BoundField
                 Expression = Expression.Replace("[" + oldname + "].", "[" + newname + "].")
                 Expression = Expression.Replace(oldname + ".", newname + ".")
             Else
-                Expression = Expression.Replace(tblname + "." + oldname, tblname + "." + newname)
+                Expression = System.Text.RegularExpressions.Regex.Replace(Expression, System.Text.RegularExpressions.Regex.Escape(tblname + "." + oldname) + "(?!\w)", (tblname + "." + newname).Replace("$", "$$"))
 
 
                 Expression = Expression.Replace("[" + tblname + "].[" + oldname + "]", "[" + tblname + "].[" + newname + "]")

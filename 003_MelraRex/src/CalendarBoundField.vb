@@ -56,6 +56,7 @@ Public Class CalendarBoundField
         _LabelControl = MyControl
 
         If CurrentMode = "customise" Then
+            RemoveHandler MyControl.Click, AddressOf DesignMode_Click
             AddHandler MyControl.Click, AddressOf DesignMode_Click
             MyControl.Cursor = Cursors.Hand
             MyControl.ReadOnly = True

@@ -283,6 +283,7 @@ Public Class LBBoundField
         _LabelControl = lb2
 
         If ViewMode = "customise" Then
+            RemoveHandler lb2.Click, AddressOf Me.DesignMode_Click
             AddHandler lb2.Click, AddressOf Me.DesignMode_Click
             lb2.Cursor = Cursors.Hand
             lb2.ReadOnly = True

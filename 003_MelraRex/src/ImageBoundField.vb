@@ -65,6 +65,7 @@ Public Class ImageBoundField
         ' In customise mode every click goes to DesignMode_Click, so the field is selected rather
         ' than zoomed, loaded or cleared.
         If ViewMode = "customise" Then
+            RemoveHandler hdr.Click, AddressOf Me.DesignMode_Click
             AddHandler hdr.Click, AddressOf Me.DesignMode_Click
             hdr.Cursor = Cursors.Hand
             hdr.ReadOnly = True

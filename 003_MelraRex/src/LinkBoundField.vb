@@ -158,6 +158,7 @@ Public Class LinkBoundField
 		MyLabel.SetHeight()
 		_LabelControl = MyLabel
 		If ViewMode = "customise" Then
+			RemoveHandler MyLabel.Click, AddressOf DesignMode_Click
 			AddHandler MyLabel.Click, AddressOf DesignMode_Click
 			MyLabel.Cursor = System.Windows.Forms.Cursors.Hand
 			MyLabel.ReadOnly = True
