@@ -137,6 +137,16 @@ Public Class LBBoundField
                     DataType = att.Value
                 Case "ValueMemberType"
                     ValueMemberType = att.Value
+                Case "IsIdentity"
+                    IsIdentity = att.Value
+                Case "IsComputed"
+                    IsComputed = att.Value
+                Case "IsPrimaryKey"
+                    IsPrimaryKey = att.Value
+                Case "Expression"
+                    Expression = att.Value
+                Case "NumericScale"
+                    NumericScale = att.Value
             End Select
         Next
         Dim nd1 As System.Xml.XmlNode
@@ -404,7 +414,7 @@ Public Class LBBoundField
         ' Refills dt1 only when MustRefresh has been set again since the last fill, then rebinds
         ' the current record.
         If MustRefresh Then
-            dt.Clear()
+            dt1.Clear()
             qadl.DataTableFill(dt1, _SelectCommand)
             MustRefresh = False
             BindData()

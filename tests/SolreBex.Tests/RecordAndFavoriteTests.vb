@@ -169,6 +169,21 @@ Public Class RecordAndFavoriteTests
                 ' Total comes back from the table's view, and the row is not left modified.
                 Assert.Equal(800D, CDec(o._dt.Rows(1)("Total")))
                 Assert.Equal(DataRowState.Unchanged, o._dt.Rows(1).RowState)
+
+                ' A customer saved on its own tab: the order's customer list, clicked, reads the
+                ' customers again, once, and the orders keep their rows.
+                o.ViewForm("Edit", 1)
+                main.MenuItemChange(0, False)
+                Dim c As ucxContainer = main.GetContainerByTableName("Customers")
+                c.ViewForm("Edit", 0)
+                prj.Tables(1).GetBoundField("Name").Control.Text = "Alice M."
+                Click(c._ucFormView, "BindingNavigatorCmdSave")
+                main.MenuItemChange(1, False)
+                Dim cid As LBBoundField = prj.Tables(2).GetBoundField("CustomerId")
+                Raise(cid.Control, "OnClick")
+                Assert.Equal(3, o._dt.Rows.Count)
+                Assert.Equal(3, cid.dt1.Rows.Count)
+                Assert.Contains("Alice M.", cid.dt1.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(1))))
             End Sub)
     End Sub
 
