@@ -325,10 +325,16 @@ Public Class ImageBoundField
                 Dim dlgOpen As New OpenFileDialog
                 dlgOpen.InitialDirectory = "c:\"
                 If dlgOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    imByte = ReadFile(dlgOpen.FileName)
-                    ms = New MemoryStream(imByte)
-                    img.PictureEdit.Image = Image.FromStream(ms)
-                    ImageChanged = True
+                    Try
+                        Dim newBytes As Byte() = ReadFile(dlgOpen.FileName)
+                        ms = New MemoryStream(newBytes)
+                        img.PictureEdit.Image = Image.FromStream(ms)
+                        imByte = newBytes
+                        ImageChanged = True
+                    Catch ex As Exception
+                        ' A file that cannot be read as a picture leaves the current picture and
+                        ' bytes as they were.
+                    End Try
                 End If
                 dlgOpen.Dispose()
             End If
