@@ -52,6 +52,7 @@ Public Class MultiBoundField
         _LabelControl = MyControl
 
         If ViewMode = "customise" Then
+            RemoveHandler MyControl.Click, AddressOf DesignMode_Click
             AddHandler MyControl.Click, AddressOf DesignMode_Click
             MyControl.Cursor = Cursors.Hand
             MyControl.ReadOnly = True
