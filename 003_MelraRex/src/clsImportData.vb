@@ -73,7 +73,7 @@ Public Class clsImportData
         End Try
 
         For Each dr As DataRow In dt.Rows
-            If dr(mi.RelatedField) = str Then
+            If Not IsDBNull(dr(mi.RelatedField)) AndAlso Not IsDBNull(str) AndAlso dr(mi.RelatedField) = str Then
                 Return dr(mi.fk.RelatedColumns(0).ColumnName)
             End If
         Next
@@ -213,6 +213,9 @@ Public Class clsImportData
             _connection.Close()
             bOK = CurrentIdi.ImportData(_connection.ConnectionString, _parent.Database.ConnectionString, CurrentIdi.SourceFileType)
         End If
+        RemoveHandler CurrentIdi.ImportEnd, AddressOf ImportItemEnd
+        RemoveHandler CurrentIdi.ImportBegin, AddressOf ImportItemBegin
+        RemoveHandler CurrentIdi.ImportProgress, AddressOf ImportItemProgress
         qa.ConnectionString = cs
         ' The progress window is released, so the next run builds a new one and sets its texts
         ' again.
