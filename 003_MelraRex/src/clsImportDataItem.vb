@@ -416,8 +416,7 @@ Public Class clsImportDataItem
                 Return False
             End If
             dtInsert = dtTemp
-            ' Update by key is only reached when an identity field is also mapped. Without one,
-            ' every source row is inserted.
+            ' Update by key loads the whole target so that source rows can be matched by key.
             If _UpdateWhenExists Then
                 Try
                     tarConn.DataTableFill(_dttar, "SELECT * FROM [" & TargetTableName & "]")
@@ -432,9 +431,14 @@ Public Class clsImportDataItem
             End If
         Else
             Try
-                ' 1=2 returns no rows but still supplies the schema, so new rows can be built and
-                ' written with DataTableUpdate.
-                tarConn.DataTableFill(_dttar, "SELECT * FROM [" & TargetTableName & "] where 1=2")
+                ' Update by key reads the whole target, whose matched rows are changed and new rows
+                ' added in the same table. Otherwise 1=2 returns no rows but still supplies the
+                ' schema, so new rows can be built and written with DataTableUpdate.
+                If _UpdateWhenExists Then
+                    tarConn.DataTableFill(_dttar, "SELECT * FROM [" & TargetTableName & "]")
+                Else
+                    tarConn.DataTableFill(_dttar, "SELECT * FROM [" & TargetTableName & "] where 1=2")
+                End If
             Catch ex As Exception
                 RaiseEvent ImportEnd()
                 DevExpress.XtraEditors.XtraMessageBox.Show(_project.MainForm, DWC_GetText("AccessTableError") & TargetTableName & "]:" & vbCrLf & ex.Message, DWC_GetText("ImportError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -443,10 +447,13 @@ Public Class clsImportDataItem
                 Return False
             End Try
             dtInsert = _dttar
+            If _UpdateWhenExists Then
+                dtUpdate = _dttar
+            End If
 
         End If
 
-        InsertRows(dtInsert, dtUpdate, tarConn)
+        Dim rowsSaved As Boolean = InsertRows(dtInsert, dtUpdate, tarConn)
 
         If _PreserveKey Then
             ProcessTemporaryTable(tarConn)
@@ -458,7 +465,7 @@ Public Class clsImportDataItem
 
         ' The target rows stay, with any row errors, until the wizard has reported and cleared them.
         _dtsrc.Clear()
-        Return True
+        Return rowsSaved
 
     End Function
 
@@ -562,7 +569,7 @@ Public Class clsImportDataItem
         For Each drt As DataRow In dtUpdate.Rows
             ' This is a linear scan with a late-bound equality test, so each source row is
             ' compared against every row of the target copy.
-            If drt(_KeyField.DataField) = drs(_SourceKeyField) Then
+            If Not IsDBNull(drs(_SourceKeyField)) AndAlso Not IsDBNull(drt(_KeyField.DataField)) AndAlso drt(_KeyField.DataField) = drs(_SourceKeyField) Then
                 Return drt
             End If
         Next
@@ -640,7 +647,7 @@ Public Class clsImportDataItem
             End Try
         End If
 
-        If Not dtUpdate Is Nothing Then
+        If Not dtUpdate Is Nothing AndAlso Not dtUpdate Is dtInsert Then
             Try
                 tarConn.DataTableUpdate(dtUpdate, "SELECT * FROM [" & TargetTableName & "]")
             Catch ex As Exception
@@ -649,6 +656,7 @@ Public Class clsImportDataItem
             End Try
 
         End If
+        Return True
 
     End Function
 

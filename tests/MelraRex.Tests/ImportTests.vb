@@ -159,6 +159,26 @@ Public Class ImportTests
         Assert.Equal(6, dt.Rows.Count)
         Assert.Equal("Bruno K.", dt.Rows(3)("Name"))
         Assert.True(CLng(dt.Rows(3)("Id")) > 103L)
+
+        ' Update by a key the project does not number itself: the row whose key exists is changed
+        ' in place, and a source row with no code is added.
+        prj = NewProject()
+        prj.GetTable("Customers").GetBoundField("Id").IsIdentity = False
+        Dim source As String = NewSource(1)
+        Dim qadl As New QADataLayer.QADataLayer
+        qadl.ConnectionString = Jet & source & ";User Id=admin;Password=;"
+        Exec(qadl, "INSERT INTO [NewCustomers] VALUES (?, ?, ?)", DBNull.Value, "Nobody", "Nowhere")
+        idi = SelectItem(prj, "Customers", source, "mdb", "NewCustomers")
+        Map(idi, "Id", "Code")
+        Map(idi, "Name", "CustName")
+        Map(idi, "City", "Town")
+        idi.DataImportOption = 1
+        Assert.True(prj.ImportData.ImportData())
+        dt = Read(prj, "SELECT * FROM [Customers] ORDER BY [Id]")
+        Assert.Equal(4, dt.Rows.Count)
+        Assert.Equal("Bruno K.", dt.Rows(1)("Name"))
+        Assert.Equal("Nobody", dt.Rows(3)("Name"))
+        Assert.False(idi.DtTargetTable.HasErrors)
     End Sub
 
     <Fact>
