@@ -677,6 +677,7 @@ Public Class clsProject
                 r.CheckObjects(Me)
             End If
         Next
+        Return dtErrors.Rows.Count = 0
     End Function
 
 
@@ -1327,13 +1328,18 @@ Public Class clsProject
                     If rel._new Then
                         sql = LCase(rel.GetSQLCreateFKConstraints)
                         ' first dropping the foreign key if they exist
-                        sql = sql.Replace("add", "drop")
                         r = InStr(sql, LCase(rel.RelationName))
-                        ' The SQL was lowercased and "add" became "drop", so cutting right after
-                        ' the relation name leaves only the drop statement. For example, if InStr
-                        ' finds the name at position 30 and the name is 10 characters long,
-                        ' Substring(0, 39) keeps everything up to and including the name.
-                        sql = sql.Substring(0, r + rel.RelationName.Length - 1)
+                        Dim p As Integer = InStrRev(sql, "add", r - 1)
+                        If p > 0 Then
+                            sql = sql.Substring(0, p - 1) & "drop" & sql.Substring(p + 2)
+                            If p < r Then r += 1
+                        End If
+                        ' The SQL was lowercased and the "add" before the relation name became
+                        ' "drop", so cutting right after the relation name and its closing bracket
+                        ' leaves only the drop statement. For example, if InStr finds the name at
+                        ' position 30 and the name is 10 characters long, Substring(0, 40) keeps
+                        ' everything up to and including the bracket after the name.
+                        sql = sql.Substring(0, r + rel.RelationName.Length)
                         cmd = ds.qadl.CreateCommand(cnn, sql)
                         ' A failed drop is ignored because the foreign key may not exist yet. The
                         ' create statement that follows is the one whose failure counts.
@@ -1357,6 +1363,7 @@ Public Class clsProject
             s = ReorderViews(vwtables)
             If Not s Then
                 AddMessag("", DWC_GetText("CalculationExpression"), "", DWC_GetText("CircularRef"))
+                cnn.Close()
                 Return False
             End If
 
