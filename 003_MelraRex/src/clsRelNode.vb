@@ -67,7 +67,7 @@ Public Class clsRelNode
             ' A unique-text foreign key is replaced by the referenced table's unique-text columns,
             ' in column order.
             If IsUniqueText(cl) Then
-                If IsForeignKey(cl, fk) Then
+                If IsForeignKey(cl, fk) AndAlso Not IsAncestorTable(fk.RelatedTable) Then
                     rel = New clsRelNode
                     ' Only the first column of each key is followed.
                     rel.Field = fk.RelatedColumns(0)
@@ -93,6 +93,14 @@ Public Class clsRelNode
                 If cnt.Columns(0).ColumnName = cl.ColumnName Then Return True
             End If
         Next
+        Return False
+    End Function
+    Private Function IsAncestorTable(ByVal tbl As DataTable) As Boolean
+        Dim node As clsRelNode = Me
+        While node IsNot Nothing
+            If node.Field.Table Is tbl Then Return True
+            node = node.Parent
+        End While
         Return False
     End Function
     Private Function IsUniqueText(ByVal cl As DataColumn) As Boolean
