@@ -724,6 +724,7 @@ Public Class clsReportItem
 			Dim mfldf As clsField = CreateField(mfield.TableName, mfield.FieldName, mfield.FirstOperValue, mfield.OperSymbol)
 			mfldf.Agregat = mfield.FirstOperValue
 			mfldf.AsName = mfield.SecondOperValue
+			mfldf.Selected = mfield.Selected
 			_parent.ds.AddQueryElement("wherefield", mfldf)
 		Next
 		str = _parent.ds.SQLSText
