@@ -33,6 +33,7 @@ Public Class clsSkin
         ' Attributes are read from elements up to five levels below the root. Elements nested
         ' deeper than that are not stored.
         For Each fruit As XmlNode In rt.ChildNodes
+            If fruit.NodeType <> XmlNodeType.Element Then Continue For
 
             If fruit.ChildNodes.Count = 0 Then
                 For Each varietal As XmlAttribute In fruit.Attributes
@@ -43,6 +44,7 @@ Public Class clsSkin
                     Store(fruit.Name & "." & varietal.Name, varietal.Value)
                 Next
                 For Each vr As XmlNode In fruit.ChildNodes
+                    If vr.NodeType <> XmlNodeType.Element Then Continue For
                     If vr.ChildNodes.Count = 0 Then
                         For Each varietal As XmlAttribute In vr.Attributes
                             Store(fruit.Name & "." & vr.Name & "." & varietal.Name, varietal.Value)
@@ -53,6 +55,7 @@ Public Class clsSkin
                         Next
 
                         For Each vr2 As XmlNode In vr.ChildNodes
+                            If vr2.NodeType <> XmlNodeType.Element Then Continue For
                             If vr2.ChildNodes.Count = 0 Then
                                 For Each varietal As XmlAttribute In vr2.Attributes
                                     Store(fruit.Name & "." & vr.Name & "." & vr2.Name & "." & varietal.Name, varietal.Value)
@@ -63,6 +66,7 @@ Public Class clsSkin
                                 Next
 
                                 For Each vr3 As XmlNode In vr2.ChildNodes
+                                    If vr3.NodeType <> XmlNodeType.Element Then Continue For
                                     If vr2.ChildNodes.Count = 0 Then
                                         For Each varietal As XmlAttribute In vr3.Attributes
                                             Store(fruit.Name & "." & vr.Name & "." & vr2.Name & "." & vr3.Name & "." & varietal.Name, varietal.Value)
@@ -73,6 +77,7 @@ Public Class clsSkin
                                         Next
 
                                         For Each vr4 As XmlNode In vr3.ChildNodes
+                                            If vr4.NodeType <> XmlNodeType.Element Then Continue For
                                             For Each varietal As XmlAttribute In vr4.Attributes
                                                 Store(fruit.Name & "." & vr.Name & "." & vr2.Name & "." & vr3.Name & "." & vr4.Name & "." & varietal.Name, varietal.Value)
                                             Next
