@@ -599,23 +599,23 @@ Public Class clsTable
         Next
 
         ' Gallery lists use fixed positions in ListFields: 1 for image, 2 for title, 3 for
-        ' subtitle, 4 for description, each checked only when shown. The index raises an error if
-        ' ListFields has fewer entries than a shown slot needs. ListType is compared
+        ' subtitle, 4 for description, each checked only when shown. A slot is skipped if
+        ' ListFields has fewer entries than it needs. ListType is compared
         ' case-insensitively.
         If ListType.ToLower.Equals("imagesgallery") Or ListType.ToLower.Equals("cardsgallery") Then
-            If ViewImage = True Then
+            If ViewImage = True AndAlso ListFields.Count >= 1 Then
                 fld1 = ListFields(1)
                 fld1.CheckObjects(_parent, ListFields, common.DWC_GetText("ListColumns"), TableName, False)
             End If
-            If ViewTitle = True Then
+            If ViewTitle = True AndAlso ListFields.Count >= 2 Then
                 fld1 = ListFields(2)
                 fld1.CheckObjects(_parent, ListFields, common.DWC_GetText("ListColumns"), TableName, False)
             End If
-            If ViewSubTitle = True Then
+            If ViewSubTitle = True AndAlso ListFields.Count >= 3 Then
                 fld1 = ListFields(3)
                 fld1.CheckObjects(_parent, ListFields, common.DWC_GetText("ListColumns"), TableName, False)
             End If
-            If ViewDescription = True Then
+            If ViewDescription = True AndAlso ListFields.Count >= 4 Then
                 fld1 = ListFields(4)
                 fld1.CheckObjects(_parent, ListFields, common.DWC_GetText("ListColumns"), TableName, False)
             End If
