@@ -660,9 +660,11 @@ Public Class CalculationExpressionEditor
                             form._project = fp._project
                             form._table = fp._table
 
-                            ' The dialog result is not checked, so the text box content is
-                            ' returned however the dialog was closed.
-                            edSvc.ShowDialog(form)
+                            ' The text box content is returned only when the dialog is
+                            ' accepted; otherwise the current value is kept.
+                            If edSvc.ShowDialog(form) <> DialogResult.OK Then
+                                Return value
+                            End If
                             Return form.TextBox1.Text
                         End Using
                     End If

@@ -237,6 +237,7 @@ Public Class frmCalculation
             DevExpress.XtraEditors.XtraMessageBox.Show(frmMain, DW_GetText("ErrCalcExp1") & ChrW(13) & ChrW(10) & _Field._LastError, DW_GetText("CalcExpError") & _Field.DataField & "]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
+        Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
     Private Sub SetTexts()
