@@ -53,9 +53,10 @@ Public Class QAToolStripRenderer
         Dim ts As ToolStrip = e.ToolStrip
         Dim mnuBtn As ToolStripButton = e.Item
 
-        ' The highlight is sized from the item's image, so a selected item must have one. For item
-        ' height 22 and image 16: top = (22-16)/2-3 = 0, band height 20, width = item width - 3.
-        If e.Item.Selected Then
+        ' The highlight is sized from the item's image, so only a selected item with one is
+        ' highlighted. For item height 22 and image 16: top = (22-16)/2-3 = 0, band height 20,
+        ' width = item width - 3.
+        If e.Item.Selected AndAlso e.Item.Image IsNot Nothing Then
             Dim r As New Rectangle(0, CInt((e.Item.Height - e.Item.Image.Size.Height) / 2 - 3), e.Item.Width - 3, e.Item.Image.Size.Height + 4)
             Dim sBrush As Brush
 
@@ -65,7 +66,9 @@ Public Class QAToolStripRenderer
             lgBrush.Dispose()
 
             sBrush = New SolidBrush(itemBorderColor)
-            g.DrawRectangle(New Pen(sBrush), r)
+            Using borderPen As New Pen(sBrush)
+                g.DrawRectangle(borderPen, r)
+            End Using
             sBrush.Dispose()
         End If
 
