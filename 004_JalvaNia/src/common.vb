@@ -177,7 +177,7 @@ Module common
             .IconLocation = System.Reflection.Assembly.GetExecutingAssembly.Location & ", 0"
             .IconLocation = sappPath & "\solrebex.exe, 0"
             .Description = sprojecttitle
-            .WorkingDirectory = mFolder & "\" & sprojecttitle
+            .WorkingDirectory = sappPath & "\Projects\" & sprojectname
             .Save()
         End With
     End Sub
