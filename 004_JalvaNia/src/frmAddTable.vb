@@ -46,15 +46,16 @@ Partial Public Class frmAddTable
         End If
     End Sub
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
-        If _new Then
-            ' The duplicate-name check runs only when adding a table.
-            Dim chkTable As clsTable = _project.GetTable(txtTableName.Text)
+        ' The duplicate-name check runs when adding a table and when editing one; the edited table
+        ' itself does not count as a duplicate.
+        Dim chkTable As clsTable = _project.GetTable(txtTableName.Text)
 
-            If Not chkTable Is Nothing Then
-                XtraMessageBox.Show(Me.TopLevelControl, DW_GetText("TableAlreadyExists"), DW_GetText("Advertising"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                txtTableName.Focus()
-                Exit Sub
-            End If
+        If Not chkTable Is Nothing AndAlso (_new OrElse Not chkTable Is _table) Then
+            XtraMessageBox.Show(Me.TopLevelControl, DW_GetText("TableAlreadyExists"), DW_GetText("Advertising"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            txtTableName.Focus()
+            Exit Sub
+        End If
+        If _new Then
             _table = _project.NewTable
             _table.SmallTitle = txtTableName.Text
             _table.ListTitle = txtTableName.Text
