@@ -964,6 +964,7 @@ Public Class frmMain
             _table.FormTitle = f.txtTitle.Text
             ucCustom.LabelControl1.Text = _table.FormTitle
         End If
+        f.Dispose()
     End Sub
 
     Private Sub ListTitleButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListTitleButton.Click
@@ -977,6 +978,7 @@ Public Class frmMain
             ucCustom.UcCardViewDesigner1.Title = _table.ListTitle
             ucCustom.UcImgGalleryDesigner1.Title = _table.ListTitle
         End If
+        f.Dispose()
     End Sub
 
     Private Sub GenerateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GenerateButton.Click
