@@ -47,7 +47,7 @@ Public Class frmPreviewForm
         Dim screenheigth As Integer = My.Computer.Screen.Bounds.Height
 
         ' Tall content makes the form nearly screen height, with a scrolling panel.
-        If _ucFormView.Height + Me.XtraScrollableControl1.Location.Y > screenheigth - 65 Then
+        If _ucFormView.Height + Me.XtraScrollableControl1.Location.Y > screenheigth - 90 Then
             Me.Height = screenheigth - 35
             Me.XtraScrollableControl1.Height = Me.Height - Me.XtraScrollableControl1.Location.Y - 55
             Me.Location = New System.Drawing.Point(Me.Location.X, 0)
