@@ -132,6 +132,11 @@ Public Class ucDataBasePanel
         DataGridView1.Refresh()
 
         ' On place le curseur sur la première ligne
+        If DataGridView1.Rows.Count = 0 Then
+            SetEnabled(DeleteFieldButton, False)
+            RaiseEvent FieldRowChanged(-1)
+            Exit Sub
+        End If
         DataGridView1.CurrentCell = DataGridView1.Rows(0).Cells(0)
 
         RefreshProperty()
@@ -345,6 +350,7 @@ Public Class ucDataBasePanel
 
         If _MoveInProcess Then Return
         If _project.CurrentTableIndex = -1 Then Exit Sub
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
 
         ' Sélection d'un champ
         Dim tbl As clsTable = _project.Tables(_project.CurrentTableIndex + 1)
@@ -529,6 +535,13 @@ Public Class ucDataBasePanel
         ' Fields(n + 1).
         DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
         tbl.RemoveField(bf)
+        If DataGridView1.CurrentRow Is Nothing Then
+            _curRow = -1
+            deleteButton.Enabled = False
+            SetEnabled(DeleteFieldButton, False)
+            RaiseEvent FieldRowChanged(-1)
+            Exit Sub
+        End If
         _curRow = DataGridView1.CurrentRow.Index
         DataGridView1.CurrentRow.Selected = True
 
@@ -729,7 +742,7 @@ Public Class ucDataBasePanel
     Public Sub RefreshRelationShipData()
 
         RefreshDGV2Data()
-        If DataGridView1.Rows.Count > 0 Then SelChanged(0)
+        SelChanged(0)
         ResizeDGColumns2()
 
     End Sub
