@@ -25,7 +25,7 @@ Public Class ucDetailView
 
     Private _CurrentMode As String                'view, edit, insert, delete, customise, previewform, customiseform
     Private _DataItemIndex As Integer
-    Private _DefaultMode As Integer
+    Private _DefaultMode As String
     Private _GenerateNavButtons As Boolean
     Private _UpdateCommand As String
     Private _InsertCommand As String
@@ -326,6 +326,7 @@ Public Class ucDetailView
                     lkp.Properties.NullText = String.Empty
                 End If
             End If
+            RemoveHandler bf.DesignMode_CtlClicked, AddressOf DesignMode_BFClicked
             AddHandler bf.DesignMode_CtlClicked, AddressOf DesignMode_BFClicked
         Next
         ' The new controls get their widths and X positions here.
@@ -501,14 +502,12 @@ Public Class ucDetailView
                     End If
                 Next bfd
 
-                ' Only the first matching search field of each table is flagged, because the loop
-                ' stops there.
+                ' Every matching search field of each table is flagged.
                 For Each fld In tbl.SearchFields
                     If Not fld Is Nothing Then
                         table_name = _parentProject.ds.GetTableName(fld.TableName)
                         If table_name = _ParentTable.TableName Then
                             fld.MustRefresh = True
-                            Exit For
                         End If
                     End If
                 Next
@@ -518,6 +517,7 @@ Public Class ucDetailView
         ' mode was captured before View() reset it. It is "insert" only when Load was called with
         ' that command, since AddNew and the copy button leave _CurrentMode as it was.
         If LCase(mode) = "insert" Then RaiseEvent Nav()
+        Return True
     End Function
     Public Function CommitData() As Boolean
 
@@ -820,6 +820,7 @@ Public Class ucDetailView
 
         BindingNavigatorMoveNextItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         BindingNavigatorMoveNextItem.Image = My.Resources.Back
+        BindingNavigatorMoveNextItem.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
         BindingNavigatorMoveNextItem.Name = "BindingNavigatorMoveNextItem"
         BindingNavigatorMoveNextItem.RightToLeftAutoMirrorImage = True
         BindingNavigatorMoveNextItem.Size = New System.Drawing.Size(23, 22)
@@ -1347,7 +1348,8 @@ Public Class ucDetailView
         _DataSource.Dispose()
         _BindingNavigator.Dispose()
         Dim ctl As Control
-        For Each ctl In Me.Controls
+        For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+            ctl = Me.Controls.Item(i)
             ctl.Dispose()
         Next
         Me.Controls.Clear()
@@ -1398,7 +1400,7 @@ Public Class ucDetailView
                     dtr.Item(bf.DataField) = lbf.BuildForPrint
                     fld.FieldFamilyType = "String"
                 Else
-                    dtr.Item(bf.DataField) = _dt.Rows.Item(DataSource.Position).Item(bf.DataField)
+                    If _dtForm.Columns.Contains(bf.DataField) Then dtr.Item(bf.DataField) = _dt.Rows.Item(DataSource.Position).Item(bf.DataField)
                     fld.FieldFamilyType = ""
                 End If
             End If
@@ -1408,7 +1410,11 @@ Public Class ucDetailView
     Public Sub SetControlLocationY(ByRef fld As BoundField)
         Dim scol As Integer
         Dim SameRowfields As clsTable.clsSameRowFieldCollection = _ParentTable.GetSameRowFields(fld)
-        scol = _FormPanelTopPadding + _ToolBarPanel.Height
+        If _ToolBarPanel.Visible Then
+            scol = _FormPanelTopPadding + _ToolBarPanel.Height
+        Else
+            scol = _FormPanelTopPadding
+        End If
         xColheight(0) = scol
         xColheight(1) = scol
         xColheight(2) = scol
@@ -1451,6 +1457,7 @@ Public Class ucDetailView
             If Not SameRowfields.fld3 Is Nothing Then
                 If SameRowfields.fld3.DrawOrder < fld.DrawOrder Then
                     fld.SetYLocation(SameRowfields.fld3.ControlRect.Location.Y)
+                    ColHeightIncrement(fld)
                     Exit Sub
                 End If
                 xColheight(SameRowfields.fld3.StartCol - 1) = curColheight(SameRowfields.fld3.StartCol - 1)
@@ -1529,8 +1536,7 @@ Public Class ucDetailView
     End Sub
     Public Sub RecalcDrawOrder()
         If _SelectedField Is Nothing Then Exit Sub
-        If _SelectedField.StartCol = 1 Then Exit Sub
-        _SelectedField.StartCol = _SelectedField.StartCol - 1
+        RecalcFieldsNumber()
     End Sub
 
     Public Sub SelectField(ByVal indx As Integer)
