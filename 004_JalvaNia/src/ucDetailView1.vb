@@ -18,7 +18,7 @@ Public Class ucDetailView1
 
     Private _DataItemIndex As Integer
 
-    Private _DefaultMode As Integer
+    Private _DefaultMode As String
 
     Private _GenerateNavButtons As Boolean
 
@@ -360,8 +360,8 @@ Public Class ucDetailView1
         Dim _selColor As Color = Color.Empty 'new Color()
         Dim fld As BoundField
 
-        ' Rebuilds every child control for the current mode. A click handler is added to each
-        ' field on every call.
+        ' Rebuilds every child control for the current mode. Each field's click handler is removed
+        ' before it is added, so a field keeps one handler however often this runs.
         Controls.Clear()
 
         For Each fld In _Fields
@@ -375,6 +375,7 @@ Public Class ucDetailView1
             End If
 
             'Customise mode
+            RemoveHandler fld.DesignMode_CtlClicked, AddressOf DesignMode_BFClicked
             AddHandler fld.DesignMode_CtlClicked, AddressOf DesignMode_BFClicked
         Next
 
@@ -556,7 +557,6 @@ Public Class ucDetailView1
                         sparentTbl = _parentProject.ds.GetTableName(cfld.TableName)
                         If sparentTbl = _ParentTable.TableName Then
                             cfld.MustRefresh = True
-                            Exit For
                         End If
                     End If
                 Next
@@ -567,6 +567,7 @@ Public Class ucDetailView1
         If LCase(CMD) = "insert" Then
             RaiseEvent Nav()
         End If
+        Return True
     End Function
 
     Public Function CommitData() As Boolean
@@ -827,7 +828,7 @@ Public Class ucDetailView1
                     ltrow(fld.DataField) = lBB.BuildForPrint
                     lsField.FieldFamilyType = "String"
                 Else
-                    ltrow(fld.DataField) = _dt.Rows(DataSource.Position)(fld.DataField)
+                    If _dtForm.Columns.Contains(fld.DataField) Then ltrow(fld.DataField) = _dt.Rows(DataSource.Position)(fld.DataField)
                     lsField.FieldFamilyType = ""
                 End If
             End If
@@ -883,6 +884,7 @@ Public Class ucDetailView1
             If Not _SeadParent.fld3 Is Nothing Then
                 If _SeadParent.fld3.DrawOrder < fld.DrawOrder Then
                     fld.SetYLocation(_SeadParent.fld3.ControlRect.Location.Y)
+                    ColHeightIncrement(fld)
                     Exit Sub
                 Else
                     xColheight(_SeadParent.fld3.StartCol - 1) = curColheight(_SeadParent.fld3.StartCol - 1)
@@ -969,10 +971,7 @@ Public Class ucDetailView1
     End Sub
 
     Public Sub RecalcDrawOrder()
-        If _SelectedField Is Nothing Then Exit Sub
-        If _SelectedField.StartCol = 1 Then Exit Sub
-
-        _SelectedField.StartCol -= 1
+        RecalcFieldsNumber()
     End Sub
 
     Public Sub SelectField(ByVal indx As Integer)
