@@ -137,8 +137,12 @@ Public Class ucFieldsSelectionTarget
         If ListBox1.Items.Count <> 0 Then
             ListBox1.SelectedIndex = 0
             ' _content is a 1-based VB Collection while list indexes are 0-based, so list row n is
-            ' always item n + 1.
-            SetHeaderFieldTextBox(_content(1))
+            ' item n + 1; in single-element mode the only row is item OneElementIndex + 1.
+            If params.OneElementInFieldsLB Then
+                SetHeaderFieldTextBox(_content(params.OneElementIndex + 1))
+            Else
+                SetHeaderFieldTextBox(_content(1))
+            End If
         End If
 
     End Sub
@@ -231,7 +235,11 @@ Public Class ucFieldsSelectionTarget
 
                 tmpField.FieldHeader = TextBox1.Text
                 ' The index raised is the 1-based collection position, not the list index.
-                RaiseEvent ColumnTextChanged(ListBox1.SelectedIndex + 1)
+                If params.OneElementInFieldsLB Then
+                    RaiseEvent ColumnTextChanged(params.OneElementIndex + 1)
+                Else
+                    RaiseEvent ColumnTextChanged(ListBox1.SelectedIndex + 1)
+                End If
             End If
         End If
 
@@ -372,6 +380,11 @@ Public Class ucFieldsSelectionTarget
                     ComboBox1.SelectedIndex = 2
                 Case "average"
                     ComboBox1.SelectedIndex = 3
+                Case "count"
+                    ' The row counter keeps its "count" aggregate while the combo shows "Somme".
+                    InProcess = True
+                    ComboBox1.SelectedIndex = 0
+                    InProcess = False
                 Case Else
                     ' An unknown aggregate shows as "Somme"; the change handler then writes "Sum"
                     ' if the selected index actually changes.
@@ -398,18 +411,22 @@ Public Class ucFieldsSelectionTarget
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         Dim _field As clsField
+        Dim _pos As Integer = ListBox1.SelectedIndex + 1
         If InProcess Then
             Exit Sub
+        End If
+        If params.OneElementInFieldsLB Then
+            _pos = params.OneElementIndex + 1
         End If
 
         ' Skips a selection that has no matching item, so a list out of step with the collection
         ' is never indexed past its end.
-        If _content.Count = 0 Or ListBox1.SelectedIndex + 1 > _content.Count Then
+        If _content.Count = 0 Or _pos > _content.Count Then
             Exit Sub
         End If
         If ListBox1.SelectedIndex <> -1 Then
 
-            _field = _content(ListBox1.SelectedIndex + 1)
+            _field = _content(_pos)
 
             If Not params.AgregatListBoxType Then
 
@@ -444,7 +461,11 @@ Public Class ucFieldsSelectionTarget
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         Dim _field As clsField
         If ListBox1.SelectedIndex <> -1 Then
-            _field = _content(ListBox1.SelectedIndex + 1)
+            If params.OneElementInFieldsLB Then
+                _field = _content(params.OneElementIndex + 1)
+            Else
+                _field = _content(ListBox1.SelectedIndex + 1)
+            End If
             ' ExtendedProperty holds the "total for this column" flag.
             _field.ExtendedProperty = CheckBox1.Checked
         End If
