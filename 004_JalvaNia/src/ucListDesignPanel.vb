@@ -67,9 +67,9 @@ Partial Public Class ucListDesignPanel
     End Sub
 
     ''' <summary>
-    ''' The other fields shrink, and the last field takes what remains so the total stays 100. For
-    ''' example, 33/33/34 plus one new field gives addvalue_2 = 25 / 4 - 1 = 5, then 28/28/29, and
-    ''' the last gets 15.
+    ''' The other fields shrink, except those no wider than the step, and the last field takes what
+    ''' remains so the total stays 100. For example, 33/33/34 plus one new field gives addvalue_2 =
+    ''' 25 / 4 - 1 = 5, then 28/28/29, and the last gets 15.
     ''' </summary>
     Private Sub UcSelectFieldsPanel1_ColumnAdded() Handles UcSelectFieldsPanel1.ColumnAdded
         Dim tbl As MelraRex.clsTable = _project.Tables(_project.CurrentTableIndex + 1)
@@ -88,7 +88,7 @@ Partial Public Class ucListDesignPanel
                 Dim fld As MelraRex.clsField = tbl.ListFields(i)
                 If fld.Width = 0 Then
                     fld.Width = 100 / tbl.ListFields.Count
-                Else
+                ElseIf fld.Width > addvalue_2 Then
                     fld.Width -= addvalue_2
                 End If
 

@@ -349,6 +349,18 @@ Public Class ModelEditingTests
         Click(f, "ListViewButton_Click")
         Assert.Equal("NormalList", tbl.ListType)
         Assert.Equal(0, tbl.ListFields.Count)
+        ' List columns: a column narrowed below the step keeps its width when another is added.
+        Dim lv As ucListDesignPanel = f.ucCustom.UcListView
+        CallPrivate(lv, "ucListDesignPanel_Load", lv, EventArgs.Empty)
+        Dim lsrc As ucTableFieldsSelection = lv.UcSelectFieldsPanel1.UcTableFieldsSelection1
+        CallPrivate(lsrc, "TreeView1_AfterSelect", lsrc.TreeView1, New TreeViewEventArgs(lsrc.TreeView1.Nodes(0)))
+        For Each n As String In {"Id", "Nom"}
+            lsrc.ListBox1.SelectedIndex = lsrc.ListBox1.Items.IndexOf(n)
+            CallPrivate(lv.UcSelectFieldsPanel1.UcFieldsSelectionTarget1, "Button2_Click", Nothing, EventArgs.Empty)
+            If n = "Id" Then lv.DataGridView1.Columns(1).Width = lv.DataGridView1.Width * 5 \ 100
+        Next
+        Assert.Equal(3, lv.DataGridView1.Columns.Count)
+        Assert.InRange(CType(tbl.ListFields(2), clsField).Width, 1, 5)
         f.Dispose()
     End Sub
 
