@@ -1332,7 +1332,7 @@ Public Class clsProject
                         Dim p As Integer = InStrRev(sql, "add", r - 1)
                         If p > 0 Then
                             sql = sql.Substring(0, p - 1) & "drop" & sql.Substring(p + 2)
-                            If p < r Then r += 1
+                            r += 1
                         End If
                         ' The SQL was lowercased and the "add" before the relation name became
                         ' "drop", so cutting right after the relation name and its closing bracket
